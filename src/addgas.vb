@@ -107,6 +107,7 @@ Public Class addgas
                 cmd.Parameters.AddWithValue("?", Me.gasname.Text)
                 Try
                     cmd.ExecuteNonQuery()
+                    valueback = bits.dmax("gasid", "gas", Nothing)
                 Catch
                     tmpstring = bits.getmsg(150)
                     tmpstring2 = bits.getmsg(149)

@@ -560,12 +560,12 @@ outofit:
 
         filepath = ""
         filein = gdatapos
-        ' Keeps everything up to and including the last backslash, or "" when there is none. For
+        ' Keeps everything up to and including the last backslash or slash, or "" when there is none. For
         ' example, "x\y\z.mdb" gives "x\y\".
         For a = 1 To Len(filein)
             manudata = Mid(filein, a, 1)
             Select Case manudata
-                Case "\"
+                Case "\", "/"
                     filepath = Left(filein, a)
             End Select
         Next
@@ -577,12 +577,12 @@ outofit:
         Dim fname As String
 
         fname = ""
-        ' Keeps the text after the last backslash, for example "x\y\z.mdb" gives "z.mdb". With no
-        ' backslash the result is "".
+        ' Keeps the text after the last backslash or slash, for example "x\y\z.mdb" gives "z.mdb". With
+        ' neither the result is "".
         For a = 1 To Len(filein)
             manudata = Mid(filein, a, 1)
             Select Case manudata
-                Case "\"
+                Case "\", "/"
                     fname = Mid(filein, a + 1)
             End Select
         Next
@@ -736,7 +736,36 @@ outofit:
 
     End Function
 
-    Public Function dlookup(ByVal valin As String, ByVal tabnamein As String, ByVal wherein As String) As String
+    ''' <summary>
+    ''' Doubles single quotes, so the text can stand inside a quoted SQL string.
+    ''' </summary>
+    Public Function addwherequotes(ByVal valin) As String
+        Return Replace(valin, "'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Adds "field like '%text%'" to mycriteria, joined with " and ", and counts it in argcount. An
+    ''' empty text adds nothing.
+    ''' </summary>
+    Public Sub AddToAny(ByVal valin As String, ByVal fieldname As String)
+        If Trim(valin) = "" Then Exit Sub
+        addcriteria(fieldname & " like " & ssql("%" & Trim(valin) & "%", "text"))
+    End Sub
+
+    ''' <summary>
+    ''' Adds "field = 'text'" to mycriteria in the same way as AddToAny.
+    ''' </summary>
+    Public Sub AddToexact(ByVal valin As String, ByVal fieldname As String)
+        If Trim(valin) = "" Then Exit Sub
+        addcriteria(fieldname & " = " & ssql(Trim(valin), "text"))
+    End Sub
+
+    Private Sub addcriteria(ByVal criterion As String)
+        If mycriteria = "" Then mycriteria = criterion Else mycriteria = mycriteria & " and " & criterion
+        argcount = argcount + 1
+    End Sub
+
+    Public Function dlookup(ByVal valin As String, ByVal tabnamein As String, Optional ByVal wherein As String = Nothing) As String
         Dim dbcombicomm As OleDbCommand
         Dim dadapter As OleDbDataAdapter
         Dim ddt As DataTable

@@ -622,7 +622,7 @@ Public Class front
         comments.Text = ""
         sex.SelectedIndex = -1
         ' Resetting to today means saveit refuses the record until a real date of birth is chosen.
-        dob.Text = Now()
+        dob.Value = Now()
 
         readings.DataSource = Nothing
 
@@ -631,7 +631,7 @@ Public Class front
 
     End Sub
 
-    Private Sub firstname_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub firstname_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles title.TextChanged, firstname.TextChanged, surname.TextChanged, addr1.TextChanged, addr2.TextChanged, addr3.TextChanged, addr4.TextChanged, addr5.TextChanged, postcode.TextChanged, patientno.TextChanged, comments.TextChanged, sex.SelectedIndexChanged, dob.ValueChanged
         If Not ignoreme = 1 Then
             isdirty = True
         End If
@@ -1204,7 +1204,7 @@ Public Class front
                 Next
                 sf.ApplyTo(Me.testgraph)
                 .RefreshChart()
-                .Image.Save(Application.StartupPath & "\chart.bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+                .Image.Save(IO.Path.Combine(Application.StartupPath, "chart.bmp"), System.Drawing.Imaging.ImageFormat.Bmp)
             End With
             savechart = 1
         Else
@@ -1441,9 +1441,9 @@ Public Class front
     ''' </summary>
     Private Sub gasid_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gasid.SelectedIndexChanged
         If gasid.SelectedIndex > 0 Then
-            Dim myaddnewgas As addnewgas
+            Dim myaddnewgas As addgas
             If CType(gasid.SelectedItem, ValueDescriptionPair).Value = "-1" Then
-                myaddnewgas = New addnewgas()
+                myaddnewgas = New addgas()
                 myaddnewgas.ShowDialog()
                 If Not valueback = "" Then
                     popcombofunc("SELECT gasid, gasname from gas where deleted = 0 order by gasname", gasid, "gas_" & valueback)

@@ -211,6 +211,29 @@ Public Class outerwin
         End If
     End Sub
 
+    ''' <summary>
+    ''' Fills the Language menu with one item for each language, then the Add/Edit item that
+    ''' changelang tests for. Returns False when the languages cannot be read.
+    ''' </summary>
+    Public Function poplangout() As Boolean
+        Dim adapter1 As New System.Data.OleDb.OleDbDataAdapter
+        Dim tempdt As New DataTable
+        adapter1.SelectCommand = New OleDb.OleDbCommand("select [language] from [languages] order by [languageid]", dbconn)
+        Try
+            adapter1.Fill(tempdt)
+        Catch myerror As OleDb.OleDbException
+            Return False
+        End Try
+        LanguageToolStripMenuItem.DropDownItems.Clear()
+        For Each dRow As DataRow In tempdt.Rows
+            LanguageToolStripMenuItem.DropDownItems.Add(dRow!language, Nothing, AddressOf changelang)
+        Next
+        LanguageToolStripMenuItem.DropDownItems.Add("&Add/Edit Language(s)", Nothing, AddressOf changelang)
+        adapter1.Dispose()
+        tempdt.Dispose()
+        Return True
+    End Function
+
     Public Sub greenlang()
         Dim lang
         If glanguageid > 0 Then 'default language

@@ -304,6 +304,13 @@ Public Class translate
         End With
     End Sub
 
+    ''' <summary>
+    ''' setlang calls this on every open form. This form's texts are English only, so there is
+    ''' nothing to load.
+    ''' </summary>
+    Public Sub poplang()
+    End Sub
+
     Private Sub clear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles clear.Click
         If MsgBox("Are you sure you want to clear, you haven't saved any changes to the language currently being edited", MsgBoxStyle.Exclamation + vbYesNo, " Are you sure?") = vbNo Then
             Exit Sub

@@ -1,0 +1,85 @@
+-- The data file GasMoData.gmd, made from this script beside the exe by the build (sqlite3).
+-- Tables and columns as the program reads and writes them, at dataversion 2.
+CREATE TABLE dataversion (versionno INTEGER, checknum DOUBLE);
+INSERT INTO dataversion VALUES (2, 1.5);
+CREATE TABLE patients (patientid INTEGER PRIMARY KEY AUTOINCREMENT, title TEXT, surname TEXT COLLATE NOCASE, firstname TEXT COLLATE NOCASE,
+  addr1 TEXT, addr2 TEXT, addr3 TEXT, addr4 TEXT, addr5 TEXT, postcode TEXT, sex TEXT, dob DATETIME, patientno TEXT COLLATE NOCASE,
+  comments TEXT, deleted INTEGER DEFAULT 0);
+CREATE TABLE readings (readingid INTEGER PRIMARY KEY AUTOINCREMENT, patientid INTEGER, readingdate DATETIME, reading NUMERIC,
+  gasid INTEGER, [unit] TEXT COLLATE NOCASE, ppm DOUBLE, cohb DOUBLE, testtype INTEGER, deleted INTEGER DEFAULT 0);
+CREATE TABLE gas (gasid INTEGER PRIMARY KEY AUTOINCREMENT, gasname TEXT COLLATE NOCASE, deleted INTEGER DEFAULT 0);
+CREATE TABLE units ([unit] TEXT COLLATE NOCASE);
+CREATE TABLE languages (languageid INTEGER PRIMARY KEY AUTOINCREMENT, [language] TEXT COLLATE NOCASE, uni INTEGER DEFAULT 0);
+CREATE TABLE translation (languageid INTEGER, formname TEXT, labelname TEXT COLLATE NOCASE, labeltext TEXT,
+  parent1 TEXT, parent2 TEXT, parent3 TEXT, parent4 TEXT, textfield TEXT);
+CREATE TABLE siteinfo (id INTEGER PRIMARY KEY AUTOINCREMENT, surgery TEXT, addr1 TEXT, addr2 TEXT, addr3 TEXT, addr4 TEXT,
+  postcode TEXT, telno TEXT, faxno TEXT, logo TEXT);
+INSERT INTO languages (languageid, [language], uni) VALUES (1, 'English', 0);
+INSERT INTO gas (gasname) VALUES ('Carbon Monoxide (CO)'), ('Hydrogen (H2)'), ('Methane (CH4)');
+INSERT INTO units ([unit]) VALUES ('ppm'), ('%COHb');
+INSERT INTO translation VALUES (1, 'front', 'label4', 'Surname:', 'GroupBox2', 'TabControl1', 'TabPage1', NULL, 't1');
+INSERT INTO translation VALUES (1, 'front', 'label5', 'First Name:', 'GroupBox2', 'TabControl1', 'TabPage1', NULL, 't2');
+INSERT INTO translation VALUES (1, 'front', 'label6', 'Address:', 'GroupBox2', 'TabControl1', 'TabPage1', NULL, 't3');
+INSERT INTO translation VALUES (1, 'outerwin', 'BreathTestToolStripMenuItem', '&Menu', NULL, NULL, NULL, NULL, 't10');
+INSERT INTO translation VALUES (1, 'outerwin', 'AddEditPatientToolStripMenuItem', '&Manage Tests', 'BreathTestToolStripMenuItem', NULL, NULL, NULL, 't11');
+INSERT INTO translation VALUES (1, 'outerwin', 'ExitToolStripMenuItem', '&Exit Breath GAS', 'BreathTestToolStripMenuItem', NULL, NULL, NULL, 't12');
+INSERT INTO translation VALUES (1, 'outerwin', 'ToolStripMenuItem2', '&Tools', NULL, NULL, NULL, NULL, 't13');
+INSERT INTO translation VALUES (1, 'outerwin', 'LanguageToolStripMenuItem', '&Language', 'ToolStripMenuItem2', NULL, NULL, NULL, 't14');
+INSERT INTO translation VALUES (1, 'outerwin', 'SiteInformationToolStripMenuItem', '&Health Care Professional Information', 'ToolStripMenuItem2', NULL, NULL, NULL, 't15');
+INSERT INTO translation VALUES (1, 'outerwin', 'PrintAmbientReadingsToolStripMenuItem', '&Manage Available Gases', 'ToolStripMenuItem2', NULL, NULL, NULL, 't16');
+INSERT INTO translation VALUES (1, 'outerwin', 'HelpToolStripMenuItem', '&Help', NULL, NULL, NULL, NULL, 't17');
+INSERT INTO translation VALUES (1, 'outerwin', 'HelpIndexToolStripMenuItem', 'Help &Index', 'HelpToolStripMenuItem', NULL, NULL, NULL, 't18');
+INSERT INTO translation VALUES (1, 'outerwin', 'ManualToolStripMenuItem', '&Manual', 'HelpToolStripMenuItem', NULL, NULL, NULL, 't19');
+INSERT INTO translation VALUES (1, 'outerwin', 'AboutToolStripMenuItem', '&About', 'HelpToolStripMenuItem', NULL, NULL, NULL, 't20');
+INSERT INTO translation VALUES (1, 'addgas', 'GroupBox1', 'Current Gases (click to delete)', NULL, NULL, NULL, NULL, 't30');
+INSERT INTO translation VALUES (1, 'addgas', 'GroupBox2', 'Add New Gas', NULL, NULL, NULL, NULL, 't31');
+INSERT INTO translation VALUES (1, 'addgas', 'savebut', 'Save', 'GroupBox2', NULL, NULL, NULL, 't32');
+INSERT INTO translation VALUES (1, 'addgas', 'Label1', 'Gas:', 'GroupBox2', NULL, NULL, NULL, 't33');
+INSERT INTO translation VALUES (1, 'addgas', 'closebut', 'Close', NULL, NULL, NULL, NULL, 't34');
+INSERT INTO translation VALUES (1, NULL, NULL, 'Tel:', NULL, NULL, NULL, NULL, 't77');
+INSERT INTO translation VALUES (1, NULL, NULL, 'Fax:', NULL, NULL, NULL, NULL, 't78');
+INSERT INTO translation VALUES (1, 'front', NULL, 'An error occured translating the form', NULL, NULL, NULL, NULL, 't128');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Do you want to save the changes to the current patient?', NULL, NULL, NULL, NULL, 't129');
+INSERT INTO translation VALUES (1, 'front', NULL, 'An error occured populating the form, the raw error message follows:', NULL, NULL, NULL, NULL, 't130');
+INSERT INTO translation VALUES (1, 'front', NULL, 'You must enter either a first name or a surname', NULL, NULL, NULL, NULL, 't131');
+INSERT INTO translation VALUES (1, 'front', NULL, 'You must enter an address', NULL, NULL, NULL, NULL, 't132');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Date of birth must be before today', NULL, NULL, NULL, NULL, 't133');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Error communicating with data, please restart the Breath Gas Monitor and try again', NULL, NULL, NULL, NULL, 't135');
+INSERT INTO translation VALUES (1, 'front', NULL, 'This patient has no results to be printed', NULL, NULL, NULL, NULL, 't136');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Error saving chart data, please restart the Breath Gas Monitor and try again', NULL, NULL, NULL, NULL, 't137');
+INSERT INTO translation VALUES (1, NULL, NULL, 'Missing Data', NULL, NULL, NULL, NULL, 't143');
+INSERT INTO translation VALUES (1, NULL, NULL, 'Are you sure?', NULL, NULL, NULL, NULL, 't147');
+INSERT INTO translation VALUES (1, NULL, NULL, 'No Results', NULL, NULL, NULL, NULL, 't148');
+INSERT INTO translation VALUES (1, NULL, NULL, 'Error', NULL, NULL, NULL, NULL, 't149');
+INSERT INTO translation VALUES (1, NULL, NULL, 'Error saving data, please restart Breath GAS and try again', NULL, NULL, NULL, NULL, 't150');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Save Changes?', NULL, NULL, NULL, NULL, 't171');
+INSERT INTO translation VALUES (1, NULL, NULL, 'Invalid Value', NULL, NULL, NULL, NULL, 't181');
+INSERT INTO translation VALUES (1, 'print', NULL, 'Patient Information', NULL, NULL, NULL, NULL, 't206');
+INSERT INTO translation VALUES (1, 'print', NULL, 'Health Care Professional', NULL, NULL, NULL, NULL, 't207');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Table Of Results', NULL, NULL, NULL, NULL, 't254');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Health Care Professional Information', NULL, NULL, NULL, NULL, 't280');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Graph(s) Of Results', NULL, NULL, NULL, NULL, 't281');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Readings between:', NULL, NULL, NULL, NULL, 't283');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'and', NULL, NULL, NULL, NULL, 't284');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Cancel', NULL, NULL, NULL, NULL, 't288');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Print Results', NULL, NULL, NULL, NULL, 't289');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Select Logo File', NULL, NULL, NULL, NULL, 't290');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Clear Logo', NULL, NULL, NULL, NULL, 't291');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Logo', NULL, NULL, NULL, NULL, 't292');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Use the tick boxes below to select the items to print', NULL, NULL, NULL, NULL, 't293');
+INSERT INTO translation VALUES (1, 'print', NULL, 'Date:', NULL, NULL, NULL, NULL, 't295');
+INSERT INTO translation VALUES (1, 'print', NULL, 'No:', NULL, NULL, NULL, NULL, 't296');
+INSERT INTO translation VALUES (1, 'print', NULL, 'Readings', NULL, NULL, NULL, NULL, 't301');
+INSERT INTO translation VALUES (1, 'addgas', NULL, 'You have not entered a gas', NULL, NULL, NULL, NULL, 't309');
+INSERT INTO translation VALUES (1, 'addgas', NULL, 'Are you sure you want to delete this gas?', NULL, NULL, NULL, NULL, 't310');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Gas:', NULL, NULL, NULL, NULL, 't315');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Reading:', NULL, NULL, NULL, NULL, 't316');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Date:', NULL, NULL, NULL, NULL, 't317');
+INSERT INTO translation VALUES (1, 'front', NULL, 'You have not selected a gas', NULL, NULL, NULL, NULL, 't320');
+INSERT INTO translation VALUES (1, 'front', NULL, 'You have not selected a reading', NULL, NULL, NULL, NULL, 't321');
+INSERT INTO translation VALUES (1, 'front', NULL, 'You have not selected a unit', NULL, NULL, NULL, NULL, 't322');
+INSERT INTO translation VALUES (1, 'front', NULL, 'The date cannot be after today', NULL, NULL, NULL, NULL, 't323');
+INSERT INTO translation VALUES (1, 'front', NULL, 'You have not entered a time', NULL, NULL, NULL, NULL, 't324');
+INSERT INTO translation VALUES (1, 'front', NULL, 'Are you sure you want to delete this reading?', NULL, NULL, NULL, NULL, 't325');
+INSERT INTO translation VALUES (1, 'front', NULL, '<Select Unit>', NULL, NULL, NULL, NULL, 't327');
+INSERT INTO translation VALUES (1, 'printout', NULL, 'Comments', NULL, NULL, NULL, NULL, 't328');
