@@ -8,8 +8,9 @@ Public Class fronttests
         f.Show()
     End Sub
 
-    Public Overloads Sub Dispose()
+    Public Overrides Sub Dispose()
         f.Dispose()
+        MyBase.Dispose()
     End Sub
 
     Private Function patientid() As Long

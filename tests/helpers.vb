@@ -76,7 +76,7 @@ Public MustInherit Class freshstart
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         dbconn.Dispose()
         IO.Directory.Delete(folder, True)
     End Sub

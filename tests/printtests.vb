@@ -1,0 +1,73 @@
+''' <summary>Print Results: the chart, the PDF report and the comment height.</summary>
+Public Class printtests
+    Inherits freshstart
+
+    Private f As New front
+
+    Public Sub New()
+        f.Show()
+        sql("INSERT INTO patients(firstname,surname,addr1,patientno,comments) VALUES ('Ann','Smith','1 High Street','P1','Feels well')")
+        sql("INSERT INTO readings(patientid,readingdate,reading,gasid,unit) VALUES (1,'2026-12-01 09:30:00',12.5,1,'ppm'),(1,'2026-12-02 10:00:00',30,1,'ppm')")
+        printtype = 1
+        gdatefrom = New Date(2026, 12, 1)
+        gdateto = New Date(2026, 12, 2)
+        ggasid = 1
+        gunit = "ppm"
+    End Sub
+
+    Public Overrides Sub Dispose()
+        f.Dispose()
+        MyBase.Dispose()
+    End Sub
+
+    Private Function savechart() As Integer
+        Return run(f, "savechart", 1)
+    End Function
+
+    ' What pdftotext or pdfimages -list prints of the report.
+    Private Function pdf(ByVal tool As String, ByVal args As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo(tool, String.Format(args, folder & "/rep_1.pdf")) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        pdf = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+    End Function
+
+    <Fact>
+    Public Sub report_holds_the_patient_each_reading_the_gas_and_the_chart()
+        Assert.Equal(1, savechart())
+        IO.File.Copy(IO.Path.Combine(Application.StartupPath, "chart.bmp"), folder & "/chart.bmp")
+        Assert.True(printresults(1))
+        Assert.Equal(folder & "\rep_1.pdf", gdoc)
+        Dim text As String = pdf("pdftotext", "{0} -")
+        Assert.Contains("Ann Smith", text)
+        Assert.Contains("12.5 ppm", text)
+        Assert.Contains("30 ppm", text)
+        Assert.Contains("Carbon Monoxide (CO)", text)
+        Assert.Contains("Feels well", text)
+        Assert.Contains("image", pdf("pdfimages", "-list {0}"))
+    End Sub
+
+    <Fact>
+    Public Sub report_without_the_graph_has_no_image()
+        g_gr = False
+        Try
+            Assert.True(printresults(1))
+        Finally
+            g_gr = True
+        End Try
+        Assert.Contains("Ann Smith", pdf("pdftotext", "{0} -"))
+        Assert.DoesNotContain("image", pdf("pdfimages", "-list {0}"))
+    End Sub
+
+    <Fact>
+    Public Sub savechart_answers_2_when_no_reading_is_in_range()
+        gdatefrom = New Date(2025, 1, 1)
+        gdateto = New Date(2025, 1, 2)
+        Assert.Equal(2, savechart())
+    End Sub
+
+    <Fact>
+    Public Sub a_comment_that_wraps_makes_the_comments_box_taller()
+        Assert.Equal(14, gettextheight("Feels well", 510))
+        Assert.True(gettextheight(Replace(Space(40), " ", "Feels well today. "), 510) > 28)
+    End Sub
+End Class
