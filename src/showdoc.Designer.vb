@@ -19,7 +19,7 @@ Partial Class showdoc
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.pages = New System.Windows.Forms.FlowLayoutPanel()
+        Me.pages = New System.Windows.Forms.Panel()
         Me.closebut = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -31,8 +31,6 @@ Partial Class showdoc
         Me.pages.TabIndex = 0
         Me.pages.Anchor = CType(15, System.Windows.Forms.AnchorStyles)
         Me.pages.AutoScroll = True
-        Me.pages.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
-        Me.pages.WrapContents = False
         '
         'closebut
         '
@@ -59,6 +57,6 @@ Partial Class showdoc
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents pages As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents pages As System.Windows.Forms.Panel
     Friend WithEvents closebut As System.Windows.Forms.Button
 End Class

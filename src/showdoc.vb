@@ -1,8 +1,10 @@
 ''' <summary>
 ''' Shows the report named in gdoc inside the program: pdftoppm renders each page to a picture, and
-''' the pictures stand one below the other in a scrolling area.
+''' the pictures are drawn one below the other in a scrolling area.
 ''' </summary>
 Public Class showdoc
+
+    Dim shown As New List(Of Image)
 
     Private Sub showdoc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "showdoc" & Process.GetCurrentProcess().Id)
@@ -13,12 +15,19 @@ Public Class showdoc
         Dim files() As String = IO.Directory.GetFiles(folder, "*.png")
         Array.Sort(files)
         For Each f As String In files
-            Dim pic As New PictureBox
-            pic.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(f)))
-            pic.Size = pic.Image.Size
-            pages.Controls.Add(pic)
+            Dim page As Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(f)))
+            shown.Add(page)
+            pages.AutoScrollMinSize = New Size(page.Width, pages.AutoScrollMinSize.Height + page.Height + 8)
         Next
         IO.Directory.Delete(folder, True)
+    End Sub
+
+    Private Sub pages_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pages.Paint
+        Dim top As Integer = pages.AutoScrollPosition.Y
+        For Each page As Image In shown
+            e.Graphics.DrawImage(page, pages.AutoScrollPosition.X, top, page.Width, page.Height)
+            top += page.Height + 8
+        Next
     End Sub
 
     Private Sub closebut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles closebut.Click
