@@ -40,6 +40,25 @@ Public Class starttests
     End Sub
 
     <Fact>
+    Public Sub language_menu_lists_each_language_then_add_edit_with_the_current_one_green()
+        Dim o As New outerwin
+        Assert.True(o.poplangout())
+        o.greenlang()
+        Dim items = o.LanguageToolStripMenuItem.DropDownItems
+        Assert.Equal({"English", "&Add/Edit Language(s)"}, items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+        Assert.Equal(Color.Green, items(0).ForeColor)
+        o.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub file_and_folder_of_a_path_split_on_either_separator()
+        Assert.Equal("logo.jpg", getfname("/home/clinic/pictures/logo.jpg"))
+        Assert.Equal("logo.jpg", getfname("C:\pictures\logo.jpg"))
+        gdatapos = "/home/clinic/GasMoData.gmd"
+        Assert.Equal("/home/clinic/", getdatapath())
+    End Sub
+
+    <Fact>
     Public Sub cohb_and_ppm_convert_on_both_sides_of_the_split()
         Assert.Equal("2.2", getcohb(10))
         Assert.Equal("16.4", getcohb(100))
