@@ -176,12 +176,7 @@ Namespace Excel
             End Set
         End Property
 
-        Public Property Value As Object
-            Get
-                Dim row As IRow = owner.sheet.GetRow(row1)
-                If IsNothing(row) OrElse IsNothing(row.GetCell(col1)) Then Return Nothing
-                Return row.GetCell(col1).ToString
-            End Get
+        Public WriteOnly Property Value As Object
             Set(ByVal v As Object)
                 Dim row As IRow = owner.sheet.GetRow(row1)
                 If IsNothing(row) Then row = owner.sheet.CreateRow(row1)

@@ -107,7 +107,6 @@ Namespace PDFCreatorPilot3Lib
         End Sub
 
         Public Function AddImageFromFilename(ByVal filename As String, ByVal compression As TxImageCompressionType) As Integer Implements PDFDocument3.AddImageFromFilename
-            If IsNothing(gfx) Then SetCurrentPage(1)
             images.Add(XImage.FromStream(New MemoryStream(File.ReadAllBytes(filename))))
             Return images.Count - 1
         End Function
