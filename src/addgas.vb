@@ -1,6 +1,8 @@
 Imports System.Data.OleDb
 Public Class addgas
     Private Sub addgas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' valueback holds a gas id only when this dialog adds one.
+        valueback = ""
         Me.HelpProvider1.HelpNamespace = glob.gapppos & "\BreathGAS.chm"
         ' The designer sets the help navigator to TopicId, so this keyword is used as a topic id.
         Me.HelpProvider1.SetHelpKeyword(Me, 5)

@@ -286,6 +286,7 @@ Public Class front
         ' 663 pixels they are about 186, 186 and 252.
         If custlist.Width >= (663 * gscalex) Then
             With custlist.Columns(1)
+                .MinimumWidth = 0.2 * custlist.Width
                 .Width = 0.28 * custlist.Width
                 .ReadOnly = True
                 If glanguageid > 0 Then
@@ -299,10 +300,10 @@ Public Class front
                 Else
                     .HeaderText = "First Name"
                 End If
-                .MinimumWidth = 0.2 * custlist.Width
             End With
 
             With custlist.Columns(2)
+                .MinimumWidth = 0.28 * custlist.Width
                 .Width = 0.28 * custlist.Width
                 .ReadOnly = True
                 If glanguageid > 0 Then
@@ -316,10 +317,10 @@ Public Class front
                 Else
                     .HeaderText = "Surname"
                 End If
-                .MinimumWidth = 0.28 * custlist.Width
             End With
 
             With custlist.Columns(3)
+                .MinimumWidth = 0.2 * custlist.Width
                 .Width = 0.38 * custlist.Width
                 .ReadOnly = True
                 If glanguageid > 0 Then
@@ -333,7 +334,6 @@ Public Class front
                 Else
                     .HeaderText = "Address"
                 End If
-                .MinimumWidth = 0.2 * custlist.Width
             End With
         End If
 
@@ -597,6 +597,7 @@ Public Class front
             readtime.Text = Format(Now(), "short time")
             ' Returning here leaves gas and unit selected, so several readings of the same gas can
             ' be entered in a row.
+            ignoreme = 0
             Exit Sub
         End If
 
@@ -1492,7 +1493,10 @@ Public Class front
         Dim myret As Object = excelexport(patientid)
 
         If Not myret = "" And Not myret = "none" Then
-            Process.Start(myret)
+            Try
+                Process.Start(myret)
+            Catch
+            End Try
         ElseIf myret = "none" Then
 
             Dim mymsg As Object, mycaption As Object

@@ -407,10 +407,16 @@ Public Class outerwin
         ' Example: glanguageid 3 opens gasmo_3.pdf. If that file is missing, gasmo_1.pdf is used
         ' instead.
         If checkfile(gapppos & "\gasmo_" & glanguageid & ".pdf") Then
-            System.Diagnostics.Process.Start(gapppos & "\gasmo_" & glanguageid & ".pdf")
+            Try
+                System.Diagnostics.Process.Start(gapppos & "\gasmo_" & glanguageid & ".pdf")
+            Catch
+            End Try
         Else
             If checkfile(gapppos & "\gasmo_" & 1 & ".pdf") Then
-                System.Diagnostics.Process.Start(gapppos & "\gasmo_" & 1 & ".pdf")
+                Try
+                    System.Diagnostics.Process.Start(gapppos & "\gasmo_" & 1 & ".pdf")
+                Catch
+                End Try
             Else
                 MsgBox("The Breath Gas Analysis Software manual (gasmo_1.pdf) cannot be found, please contact us to obtain this file", MsgBoxStyle.Exclamation, "Error locating file")
             End If

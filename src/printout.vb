@@ -68,9 +68,9 @@ Public Class printout
 
         If openfile.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim cmd
-            ' The copy and the database write are skipped when the chosen path equals gdatapos
-            ' plus the file name.
-            If openfile.FileName <> gdatapos & getfname(openfile.FileName) Then
+            ' The copy and the database write are skipped when the chosen file already stands in
+            ' the data file's folder; both paths are compared with "/" as the separator.
+            If Replace(openfile.FileName, "\", "/") <> Replace(getdatapath() & getfname(openfile.FileName), "\", "/") Then
                 FileCopy(openfile.FileName, getdatapath() & getfname(openfile.FileName))
                 If dcount("id", "siteinfo", Nothing) > 0 Then
                     ' The UPDATE has no WHERE clause, so every siteinfo row gets the logo.

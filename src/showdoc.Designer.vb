@@ -51,6 +51,7 @@ Partial Class showdoc
         Me.Controls.Add(Me.pages)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.ShowIcon = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Name = "showdoc"
         Me.Text = "Report"
         Me.ResumeLayout(False)

@@ -156,7 +156,9 @@ Namespace Excel
 
         Public WriteOnly Property MergeCells As Boolean
             Set(ByVal value As Boolean)
-                If value Then owner.sheet.AddMergedRegion(New CellRangeAddress(row1, row2, 0, 255))
+                ' Merging a range that is merged already changes nothing, as in Excel.
+                Dim region As New CellRangeAddress(row1, row2, 0, 255)
+                If value AndAlso Not owner.sheet.IsMergedRegion(region) Then owner.sheet.AddMergedRegion(region)
             End Set
         End Property
 

@@ -25,15 +25,6 @@ Public Class exceltests
         Return result
     End Function
 
-    Private Function controls(ByVal parent As Control) As List(Of Control)
-        Dim all As New List(Of Control)
-        For Each c As Control In parent.Controls
-            all.Add(c)
-            all.AddRange(controls(c))
-        Next
-        Return all
-    End Function
-
     <Fact>
     Public Sub checkexcel_finds_excel()
         Dim f As New front
@@ -58,6 +49,9 @@ Public Class exceltests
         Assert.Equal(5, co.LastRowNum)
         Assert.Equal("4 ppm", h2.GetRow(4).GetCell(2).StringCellValue)
         Assert.Equal(4, h2.LastRowNum)
+        For Each sheet In {co, h2}
+            Assert.Equal({"A1:IV1", "A2:IV2"}, Enumerable.Range(0, sheet.NumMergedRegions).Select(Function(i) sheet.GetMergedRegion(i).FormatAsString()))
+        Next
     End Sub
 
     <Fact>

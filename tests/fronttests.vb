@@ -110,11 +110,36 @@ Public Class fronttests
                       d.Close()
                   End Sub)
         Assert.Equal("Nitric Oxide", CType(f.gasid.SelectedItem, ValueDescriptionPair).Description)
+        f.gasid.SelectedIndex = 1
+        answering(DialogResult.OK, Sub() f.gasid.SelectedIndex = f.gasid.Items.Count - 1, Sub(dialog) dialog.Close())
+        Assert.Equal("-1", CType(f.gasid.SelectedItem, ValueDescriptionPair).Value)
+    End Sub
+
+    Private Function isdirty() As Boolean
+        Return GetType(front).GetField("isdirty", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    <Fact>
+    Public Sub editing_a_field_marks_the_patient_unsaved_also_after_a_reading_is_saved()
+        f.postcode.Text = "AB1 2CD"
+        Assert.True(isdirty())
+        fillpatient("Ann", "Smith")
+        f.TabControl1.SelectedIndex = 1
+        f.gasid.SelectedIndex = 1
+        f.reading.Text = "40"
+        f.unit.Text = "ppm"
+        run(f, "Button7_Click", Nothing, EventArgs.Empty)
+        Assert.False(isdirty())
+        f.addr5.Text = "Town"
+        Assert.True(isdirty())
     End Sub
 
     <Fact>
-    Public Sub editing_a_field_marks_the_patient_unsaved()
-        f.postcode.Text = "AB1 2CD"
-        Assert.True(GetType(front).GetField("isdirty", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+    Public Sub the_patient_list_follows_the_window_wider_and_narrower_again()
+        Dim narrow As Integer = f.Width
+        f.Width = 1200
+        f.Width = narrow
+        Assert.Equal(CInt(0.28 * f.custlist.Width), f.custlist.Columns(1).Width)
+        Assert.Equal(CInt(0.38 * f.custlist.Width), f.custlist.Columns(3).Width)
     End Sub
 End Class

@@ -71,6 +71,16 @@ Public MustInherit Class freshstart
         Return shown
     End Function
 
+    ''' <summary>Every control under parent, at any depth.</summary>
+    Public Shared Function controls(ByVal parent As Control) As List(Of Control)
+        Dim all As New List(Of Control)
+        For Each c As Control In parent.Controls
+            all.Add(c)
+            all.AddRange(controls(c))
+        Next
+        Return all
+    End Function
+
     ''' <summary>Calls a form's private handler or function by name.</summary>
     Public Shared Function run(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)

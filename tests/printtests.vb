@@ -70,4 +70,27 @@ Public Class printtests
         Assert.Equal(14, gettextheight("Feels well", 510))
         Assert.True(gettextheight(Replace(Space(40), " ", "Feels well today. "), 510) > 28)
     End Sub
+
+    <Fact>
+    Public Sub picking_the_logo_that_stands_beside_the_data_file_keeps_it()
+        Using logo As New Bitmap(4, 4)
+            logo.Save(folder & "/logo.jpg", Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim before() As Byte = IO.File.ReadAllBytes(folder & "/logo.jpg")
+        Dim p As New printout
+        p.Show()
+        answering(DialogResult.OK, Sub() run(p, "Button2_Click", Nothing, EventArgs.Empty),
+                  Sub(dialog)
+                      Dim all As List(Of Control) = controls(dialog)
+                      Dim name As ComboBox = all.OfType(Of ComboBox).First(Function(c) c.Text = "")
+                      ' Mono's dialog refuses any file while it shows a folder that is gone (its last
+                      ' folder), so an empty folder is opened first by typing its name.
+                      For Each typed As String In {IO.Directory.CreateDirectory(folder & "/empty").FullName, folder & "/logo.jpg"}
+                          name.Text = typed
+                          all.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick()
+                      Next
+                  End Sub)
+        p.Dispose()
+        Assert.Equal(before, IO.File.ReadAllBytes(folder & "/logo.jpg"))
+    End Sub
 End Class
