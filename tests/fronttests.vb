@@ -24,6 +24,16 @@ Public Class fronttests
         f.dob.Value = New Date(1970, 5, 1)
     End Sub
 
+    ''' <summary>Saves a reading of the first gas, on Other Details, for a new patient Ann Smith.</summary>
+    Private Sub addreading(ByVal value As String, ByVal unit As String)
+        fillpatient("Ann", "Smith")
+        f.TabControl1.SelectedIndex = 1
+        f.gasid.SelectedIndex = 1
+        f.reading.Text = value
+        f.unit.Text = unit
+        run(f, "Button7_Click", Nothing, EventArgs.Empty)
+    End Sub
+
     Private Function listed() As List(Of String)
         Dim names As New List(Of String)
         For Each r As DataGridViewRow In f.custlist.Rows
@@ -85,12 +95,7 @@ Public Class fronttests
 
     <Fact>
     Public Sub a_reading_for_a_new_patient_saves_the_patient_the_reading_and_the_new_unit_then_deletes()
-        fillpatient("Ann", "Smith")
-        f.TabControl1.SelectedIndex = 1
-        f.gasid.SelectedIndex = 1
-        f.reading.Text = "12.5"
-        f.unit.Text = "mg/L"
-        run(f, "Button7_Click", Nothing, EventArgs.Empty)
+        addreading("12.5", "mg/L")
         Assert.NotEqual(0, patientid())
         Assert.Equal("12.5", dlookup("reading", "readings", "patientid = " & patientid() & " and unit = 'mg/L'"))
         Assert.Equal("mg/L", dlookup("unit", "units", "unit = 'mg/L'"))
@@ -123,12 +128,7 @@ Public Class fronttests
     Public Sub editing_a_field_marks_the_patient_unsaved_also_after_a_reading_is_saved()
         f.postcode.Text = "AB1 2CD"
         Assert.True(isdirty())
-        fillpatient("Ann", "Smith")
-        f.TabControl1.SelectedIndex = 1
-        f.gasid.SelectedIndex = 1
-        f.reading.Text = "40"
-        f.unit.Text = "ppm"
-        run(f, "Button7_Click", Nothing, EventArgs.Empty)
+        addreading("40", "ppm")
         Assert.False(isdirty())
         f.addr5.Text = "Town"
         Assert.True(isdirty())
