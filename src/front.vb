@@ -1027,9 +1027,9 @@ Public Class front
         If Not saveit() Then
             Exit Sub
         End If
-        ' This count includes readings marked deleted. A savechart result of 2 covers the case
+        ' This count leaves out readings marked deleted. A savechart result of 2 covers the case
         ' where none fall in the chosen range.
-        If dcount("readingid", "readings", "patientid = " & patientid) <= 0 Then
+        If dcount("readingid", "readings", "patientid = " & patientid & " and deleted <> -1") <= 0 Then
             Dim mymsg As Object, mycaption As Object
             mymsg = getmsg(136)
             mycaption = getmsg(148)

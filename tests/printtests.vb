@@ -93,4 +93,20 @@ Public Class printtests
         p.Dispose()
         Assert.Equal(before, IO.File.ReadAllBytes(folder & "/logo.jpg"))
     End Sub
+
+    <Fact>
+    Public Sub print_results_for_a_patient_whose_readings_are_all_deleted_says_no_results()
+        sql("UPDATE readings set deleted = -1")
+        sql("UPDATE patients set dob = '1970-05-01'")
+        run(f, "Button1_Click", Nothing, EventArgs.Empty)
+        run(f, "custlist_CellClick", Nothing, New DataGridViewCellEventArgs(1, 0))
+        Dim opened As Boolean = False
+        Dim shown As List(Of String) = answering(DialogResult.OK, Sub() run(f, "Button6_Click", Nothing, EventArgs.Empty),
+                                                 Sub(dialog)
+                                                     opened = True
+                                                     dialog.Close()
+                                                 End Sub)
+        Assert.Contains("This patient has no results to be printed", shown)
+        Assert.False(opened)
+    End Sub
 End Class
