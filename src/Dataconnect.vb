@@ -170,7 +170,7 @@ TryConnect:
         Dim dadapter As New OleDbDataAdapter
         Dim dset As New DataSet
         dadapter.SelectCommand = New System.Data.OleDb.OleDbCommand("select * from " & tabname, dbconn)
-        dadapter.SelectCommand().CommandType = CommandType.TableDirect
+        dadapter.SelectCommand().CommandType = CommandType.Text
 
         Try
             dadapter.Fill(dset)

@@ -77,8 +77,10 @@ Public Class FormFreezer
     ''' <remarks></remarks>
     Sub showpic()
         ' Call only between prepFreeze or Freeze and the final Unfreeze; PictureBox is Nothing
-        ' otherwise.
+        ' otherwise. The snapshot was added behind outerwin's controls, so it is brought over
+        ' them.
         Me.PictureBox.Visible = True
+        Me.PictureBox.BringToFront()
     End Sub
     ''' <summary>
     ''' Freeze the form.
@@ -145,6 +147,7 @@ Public Class FormFreezer
         On Error Resume Next
         outerwin.Controls.Remove(Me.PictureBox)
         On Error GoTo 0
+        Me.PictureBox.Image.Dispose()
         Me.PictureBox.Dispose()
         Me.PictureBox = Nothing
     End Sub

@@ -23,7 +23,7 @@ Public Class addgas
         tmpstring = ""
 
         sqlcompanies = New OleDbCommand("select [labelname],[labeltext],[parent1],[parent2],[parent3] from [translation] where [languageid] = " & glanguageid & " and formname = 'addgas' order by [parent1],[parent2],[parent3],[labelname]", dbconn)
-        sqlcompanies.CommandType = CommandType.TableDirect
+        sqlcompanies.CommandType = CommandType.Text
         dta.SelectCommand = sqlcompanies
         Try
             dta.Fill(dst) 'this connects to a data source and populates a previously defined set of data tables

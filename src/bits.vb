@@ -75,8 +75,8 @@ Module bits
             End If
 
             'do db part
-            dbcombicomm = New OleDbCommand("SELECT patients.title, patients.surname, patients.firstname, patients.addr1, patients.addr2, patients.addr3, patients.addr4, patients.addr5, patients.postcode, patients.sex, patients.patientno, patients.dob, readings.readingdate, readings.readingid, readings.reading, readings.deleted, patients.patientid, readings.gasid, readings.unit FROM patients INNER JOIN readings ON patients.patientid = readings.patientid WHERE readings.deleted = 0 And readings.patientid = " & patientid & " and readings.readingdate between #" & Format(CDate(gdatefrom & " 00:00"), "MM/dd/yyyy HH:mm") & "# and #" & Format(CDate(gdateto & " 23:59"), "MM/dd/yyyy HH:mm") & "# " & othersearch & " ORDER BY readings.gasid, readings.[unit], readings.readingdate, readings.readingid", dbconn)
-            dbcombicomm.CommandType = CommandType.TableDirect
+            dbcombicomm = New OleDbCommand("SELECT patients.title, patients.surname, patients.firstname, patients.addr1, patients.addr2, patients.addr3, patients.addr4, patients.addr5, patients.postcode, patients.sex, patients.patientno, patients.dob, readings.readingdate, readings.readingid, readings.reading, readings.deleted, patients.patientid, readings.gasid, readings.unit FROM patients INNER JOIN readings ON patients.patientid = readings.patientid WHERE readings.deleted = 0 And readings.patientid = " & patientid & " and readings.readingdate between #" & Format(CDate(gdatefrom & " 00:00"), "MM\/dd\/yyyy HH\:mm") & "# and #" & Format(CDate(gdateto & " 23:59"), "MM\/dd\/yyyy HH\:mm") & "# " & othersearch & " ORDER BY readings.gasid, readings.[unit], readings.readingdate, readings.readingid", dbconn)
+            dbcombicomm.CommandType = CommandType.Text
             sqlls = ""
             buttquan = ""
             dadapter = New OleDbDataAdapter
@@ -114,6 +114,8 @@ dostart:
                 ' export gives up through nogo.
                 If pgnum = 3 Then
                     On Error GoTo nogo
+                    ' The Excel that the user has open is not this export's to quit.
+                    expobject = Nothing
                     GoTo nogo
                 Else
                     MsgBox("A copy of Microsoft Excel is already running, please close this instance and click ok when ready", MsgBoxStyle.Exclamation, "Excel Already Open")
@@ -235,8 +237,16 @@ dostart:
             Return diange.FileName
             Exit Function
 nogo:
-            expobject = Nothing
             MsgBox(Err.Description & vbNewLine & vbNewLine & "Cannot export to Excel", MsgBoxStyle.Exclamation, "Error During Export")
+            ' The hidden Excel that this export started is closed and released, so it does not
+            ' stay running and block the next export. GoTo -1 ends the error being handled, so a
+            ' failure here is skipped too.
+            On Error GoTo -1
+            On Error Resume Next
+            exobj.Close(SaveChanges:=False)
+            expobject.Quit()
+            System.Runtime.InteropServices.Marshal.FinalReleaseComObject(expobject)
+            expobject = Nothing
             On Error GoTo 0
             Return ""
             Exit Function
@@ -295,7 +305,7 @@ nogo:
         '<combo> = combo name to populate
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -350,7 +360,7 @@ nogo:
         '<combo> = combo name to populate
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -653,7 +663,7 @@ outofit:
         Dim xerr As OleDbException
 
         dbcombicomm = New OleDbCommand(sqlstr, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         ddts = New DataTable
@@ -717,7 +727,7 @@ outofit:
                     Case "date"
                         outval = "'" & Format(CDate(valin), "yyyy-MM-dd") & "'"
                     Case "datetime"
-                        outval = "'" & Format(CDate(valin), "yyyy-MM-dd HH:mm:ss") & "'"
+                        outval = "'" & Format(CDate(valin), "yyyy-MM-dd HH\:mm\:ss") & "'"
                     Case "sqlbool"
                         ' Only 1 maps to True. Through the String return type this comes out as
                         ' the text "True" or "False".
@@ -785,7 +795,7 @@ outofit:
         ddt = New DataTable
         dds = New DataSet
         dbcombicomm = New OleDbCommand(sqlstr, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter.SelectCommand = dbcombicomm
         Try
             dadapter.Fill(dds)
@@ -824,7 +834,7 @@ outofit:
         Dim xerr As OleDbException
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -865,7 +875,7 @@ outofit:
         Dim xerr As OleDbException
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -921,7 +931,7 @@ outofit:
         Dim outpat As Long
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -967,7 +977,7 @@ gotitem:
         Dim cnt As Integer
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -1017,7 +1027,7 @@ gotitem:
         Dim xerr As OleDbException
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -1058,7 +1068,7 @@ gotitem:
         Dim xerr As OleDbException
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -1101,7 +1111,7 @@ gotitem:
         Dim xerr As OleDbException
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -1149,7 +1159,7 @@ gotitem:
         '<combo> = combo name to populate
 
         dbcombicomm = New OleDbCommand(sqlin, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
         dds = New DataSet
@@ -1202,7 +1212,7 @@ gotitem:
         ddt = New DataTable
         dds = New DataSet
         dbcombicomm = New OleDbCommand(sqlstr, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter.SelectCommand = dbcombicomm
         Try
             dadapter.Fill(dds)
@@ -1253,7 +1263,7 @@ gotitem:
         ddt = New DataTable
         dds = New DataSet
         dbcombicomm = New OleDbCommand(sqlstr, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter.SelectCommand = dbcombicomm
         Try
             dadapter.Fill(dds)
@@ -1303,7 +1313,7 @@ gotitem:
         ddt = New DataTable
         dds = New DataSet
         dbcombicomm = New OleDbCommand(sqlstr, dbconn)
-        dbcombicomm.CommandType = CommandType.TableDirect
+        dbcombicomm.CommandType = CommandType.Text
         dadapter.SelectCommand = dbcombicomm
         Try
             dadapter.Fill(dds)

@@ -116,6 +116,8 @@ Public Class front
 
         fillbrush.Dispose()
         textbrush.Dispose()
+        mainPath.Dispose()
+        stringF.Dispose()
 
     End Sub
 
@@ -138,7 +140,7 @@ Public Class front
 
         ignoreme = 1
 
-        cmd.CommandType = CommandType.TableDirect
+        cmd.CommandType = CommandType.Text
         adapter.SelectCommand = cmd
 
         Try
@@ -696,7 +698,7 @@ Public Class front
         Dim age
 
         Dim cmd As New OleDb.OleDbCommand("select * from patients where patientid = " & patientid, dbconn)
-        cmd.CommandType = CommandType.TableDirect
+        cmd.CommandType = CommandType.Text
         adapter.SelectCommand = cmd
 
         Try
@@ -807,7 +809,7 @@ Public Class front
 
     Public Sub poptests(Optional ByVal gasidin = 0)
         Dim tmpret As Boolean
-        tmpret = popcombofunc("SELECT DISTINCT gas.gasid,gas.gasname from gas inner join readings on gas.gasid = readings.gasid where readings.deleted <> -1", filter_gas, "filtergas_" & gasidin)
+        tmpret = popcombofunc("SELECT DISTINCT gas.gasid,gas.gasname from gas inner join readings on gas.gasid = readings.gasid where readings.deleted <> -1 and readings.patientid = " & patientid, filter_gas, "filtergas_" & gasidin)
     End Sub
 
     Public Sub poptests2()
@@ -975,9 +977,9 @@ Public Class front
                 Exit Function
             End Try
 
-            ' Only whatdoin = 1 picks up the id of a new row, taking it as the highest patientid
-            ' in the table. A plain save of a new patient leaves patientid at 0.
-            If whatdoin = 1 Then
+            ' The id of a new row is picked up, taking it as the highest patientid in the table, so
+            ' a later save updates that row instead of inserting another.
+            If whatdoin = 1 Or patientid = 0 Then
                 patientid = dmax("patientid", "patients", Nothing)
             End If
 
@@ -1101,11 +1103,12 @@ Public Class front
         Dim adapter As New OleDb.OleDbDataAdapter()
         ' The range runs from the start of gdatefrom to 23:59 of gdateto. Dates are written as
         ' MM/dd/yyyy inside # because # date literals in this SQL are read in month/day order
-        ' whatever the machine locale.
-        Dim cmd As New OleDb.OleDbCommand("SELECT patients.title, patients.surname, patients.firstname, patients.addr1, patients.addr2, patients.addr3, patients.addr4, patients.addr5, patients.postcode, patients.sex, patients.patientno, patients.dob, readings.readingdate, readings.readingid, readings.reading, readings.unit, readings.deleted, patients.patientid, readings.gasid FROM patients INNER JOIN readings ON patients.patientid = readings.patientid WHERE readings.deleted = 0 And patients.patientid = " & patientid & " and readings.readingdate between #" & Format(CDate(gdatefrom & " 00:00"), "MM/dd/yyyy HH:mm") & "# and #" & Format(CDate(gdateto & " 23:59"), "MM/dd/yyyy HH:mm") & "# and readings.gasid = " & ggasid & " and readings.unit = " & ssql(gunit, "text") & " ORDER BY readings.readingdate, readings.readingid", dbconn)
+        ' whatever the machine locale. The / and : are escaped so the locale's own separators
+        ' are not put in their place.
+        Dim cmd As New OleDb.OleDbCommand("SELECT patients.title, patients.surname, patients.firstname, patients.addr1, patients.addr2, patients.addr3, patients.addr4, patients.addr5, patients.postcode, patients.sex, patients.patientno, patients.dob, readings.readingdate, readings.readingid, readings.reading, readings.unit, readings.deleted, patients.patientid, readings.gasid FROM patients INNER JOIN readings ON patients.patientid = readings.patientid WHERE readings.deleted = 0 And patients.patientid = " & patientid & " and readings.readingdate between #" & Format(CDate(gdatefrom & " 00:00"), "MM\/dd\/yyyy HH\:mm") & "# and #" & Format(CDate(gdateto & " 23:59"), "MM\/dd\/yyyy HH\:mm") & "# and readings.gasid = " & ggasid & " and readings.unit = " & ssql(gunit, "text") & " ORDER BY readings.readingdate, readings.readingid", dbconn)
         Dim thisrow As DataRow
 
-        cmd.CommandType = CommandType.TableDirect
+        cmd.CommandType = CommandType.Text
         adapter.SelectCommand = cmd
 
         Try
@@ -1144,7 +1147,7 @@ Public Class front
 
         Next
 
-        max = dmax("reading", "readings", "readings.deleted = 0 And readings.patientid = " & patientid & " and readings.readingdate between #" & Format(CDate(gdatefrom & " 00:00"), "MM/dd/yyyy HH:mm") & "# and #" & Format(CDate(gdateto & " 23:59"), "MM/dd/yyyy HH:mm") & "# and readings.gasid = " & ggasid & " and readings.unit = " & ssql(gunit, "text"))
+        max = dmax("reading", "readings", "readings.deleted = 0 And readings.patientid = " & patientid & " and readings.readingdate between #" & Format(CDate(gdatefrom & " 00:00"), "MM\/dd\/yyyy HH\:mm") & "# and #" & Format(CDate(gdateto & " 23:59"), "MM\/dd\/yyyy HH\:mm") & "# and readings.gasid = " & ggasid & " and readings.unit = " & ssql(gunit, "text"))
         ' The Y axis top is 25 when the largest reading is below 25. Otherwise it is the largest
         ' reading rounded up to the next multiple of 5. Example: a max of 37 steps min through 0,
         ' 5 ... 40, so hold = 40; a max of 35 stops at 35.

@@ -330,7 +330,7 @@ Public Class outerwin
         Dim comtest As OleDb.OleDbCommand = New OleDb.OleDbCommand(
          "select [labelname],[labeltext],[parent1],[parent2],[parent3] from [translation] where [languageid] = " & glanguageid & " and formname = 'outerwin' order by [parent1],[parent2],[parent3],[labelname]", dbconn
             )
-        comtest.CommandType = CommandType.TableDirect
+        comtest.CommandType = CommandType.Text
         adapter1.SelectCommand = comtest
 
         Try

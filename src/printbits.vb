@@ -6,10 +6,10 @@ Module printbits
     Dim pno As Integer = 0
     Dim toppos As Integer = 0
     ''' <summary>
-    ''' Writes rep_&lt;patientid&gt;.pdf in gapppos for one patient. It returns False only when the
-    ''' query throws an OleDbException. With printtype 1 the dates, gas and unit come from glob.
-    ''' Otherwise they come from datefrom and dateto, and each range covers whole days from 00:00 to
-    ''' 23:59.
+    ''' Writes rep_&lt;patientid&gt;.pdf in gapppos for one patient. It returns False when the
+    ''' query throws an OleDbException or finds no reading. With printtype 1 the dates, gas and
+    ''' unit come from glob. Otherwise they come from datefrom and dateto, and each range covers
+    ''' whole days from 00:00 to 23:59.
     ''' </summary>
     Public Function printresults(ByVal patientid As Object, Optional ByVal datefrom As Object = Nothing, Optional ByVal dateto As Object = Nothing) As Boolean
         ' Languages flagged as unicode switch to a font with wider glyph coverage.
@@ -40,20 +40,21 @@ Module printbits
             "readings.reading, readings.deleted, patients.patientid, readings.gasid, readings.unit, patients.comments " & _
             "FROM patients INNER JOIN readings ON patients.patientid = readings.patientid " & _
             "WHERE readings.deleted = 0 And readings.patientid = " & patientid & _
-            " and readings.readingdate between #" & Format(CDate(glob.gdatefrom & " 00:00"), "MM/dd/yyyy HH:mm") & _
-            "# and #" & Format(CDate(glob.gdateto & " 23:59"), "MM/dd/yyyy HH:mm") & "# and readings.gasid = " & glob.ggasid & _
+            " and readings.readingdate between #" & Format(CDate(glob.gdatefrom & " 00:00"), "MM\/dd\/yyyy HH\:mm") & _
+            "# and #" & Format(CDate(glob.gdateto & " 23:59"), "MM\/dd\/yyyy HH\:mm") & "# and readings.gasid = " & glob.ggasid & _
             " and readings.unit = " & ssql(glob.gunit, "text") & " ORDER BY readings.readingdate, readings.readingid", glob.dbconn)
         Else
             olecommand = New System.Data.OleDb.OleDbCommand("SELECT patients.title, patients.surname, patients.firstname, " & _
             "patients.addr1, patients.addr2, patients.addr3, patients.addr4, patients.addr5, patients.postcode, " & _
             "patients.sex, patients.patientno, patients.dob, readings.readingdate, readings.readingid, " & _
-            "readings.ppm, readings.cohb, readings.deleted, patients.patientid, readings.testtype, patients.comments " & _
+            "readings.ppm, readings.cohb, readings.deleted, patients.patientid, readings.testtype, patients.comments, " & _
+            "readings.gasid, readings.reading, readings.unit " & _
             "FROM patients INNER JOIN readings ON patients.patientid = readings.patientid " & _
             "WHERE readings.deleted = 0 And patients.patientid = " & patientid & _
-            " and readings.readingdate between #" & Format(CDate(datefrom), "MM/dd/yyyy") & _
-            " 00:00# and #" & Format(CDate(dateto), "MM/dd/yyyy") & " 23:59# ORDER BY readings.readingdate, readings.readingid", glob.dbconn)
+            " and readings.readingdate between #" & Format(CDate(datefrom), "MM\/dd\/yyyy") & _
+            " 00:00# and #" & Format(CDate(dateto), "MM\/dd\/yyyy") & " 23:59# ORDER BY readings.readingdate, readings.readingid", glob.dbconn)
         End If
-        olecommand.CommandType = CommandType.TableDirect
+        olecommand.CommandType = CommandType.Text
         oleadapter.SelectCommand = olecommand
         ' Only OleDbException is handled here. The cursor is restored and the objects are released
         ' before returning False. Any other exception propagates.
@@ -72,7 +73,15 @@ Module printbits
         End Try
         dt = data.Tables(0)
         ' Patient details come from the first row, since the join repeats them on every reading.
-        ' Rows(0) needs at least one reading in the range. With none, an exception is raised here.
+        ' Rows(0) needs at least one reading in the range. With none, no report is made and the
+        ' answer is False.
+        If dt.Rows.Count = 0 Then
+            System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+            olecommand.Dispose()
+            data.Dispose()
+            oleadapter.Dispose()
+            Return False
+        End If
         r = dt.Rows(0)
         ' Remove the previous report for this patient. Errors are ignored, for example when no
         ' file exists yet.
@@ -432,8 +441,8 @@ Module printbits
     End Function
     ''' <summary>
     ''' Opens a new page and makes it current. It moves toppos back to 42, the top margin. With
-    ''' "results" it draws a table header row with its own fixed columns and labels and leaves
-    ''' toppos at 58. Any other value of whereat gives a blank page.
+    ''' "results" it draws the results table's header row again, with the first page's columns
+    ''' and labels, and leaves toppos at 58. Any other value of whereat gives a blank page.
     ''' </summary>
     Public Sub addpage(ByVal whereat As String, ByVal pdf As PDFCreatorPilot3Lib.PDFDocument3, ByVal fontname As String)
         With pdf
@@ -444,33 +453,32 @@ Module printbits
             If whereat = "results" Then
                 .PDFPAGE_SetLineWidth(1)
                 .PDFPAGE_MoveTo(42, toppos)
-                .PDFPAGE_LineTo(552, toppos)
+                If glob.printtype = 1 Then
+                    .PDFPAGE_LineTo(384, toppos)
+                Else
+                    .PDFPAGE_LineTo(484, toppos)
+                End If
                 .PDFPAGE_Stroke()
                 .PDFPAGE_SetLineWidth(1)
                 .PDFPAGE_MoveTo(42, toppos)
                 .PDFPAGE_LineTo(42, toppos + 16)
                 .PDFPAGE_Stroke()
                 .PDFPAGE_SetLineWidth(1)
-                .PDFPAGE_MoveTo(206, toppos)
-                .PDFPAGE_LineTo(206, toppos + 16)
+                .PDFPAGE_MoveTo(92, toppos)
+                .PDFPAGE_LineTo(92, toppos + 16)
                 .PDFPAGE_Stroke()
                 .PDFPAGE_SetLineWidth(1)
-                .PDFPAGE_MoveTo(270, toppos)
-                .PDFPAGE_LineTo(270, toppos + 16)
+                .PDFPAGE_MoveTo(256, toppos)
+                .PDFPAGE_LineTo(256, toppos + 16)
                 .PDFPAGE_Stroke()
                 .PDFPAGE_SetLineWidth(1)
-                .PDFPAGE_MoveTo(334, toppos)
-                .PDFPAGE_LineTo(334, toppos + 16)
-                .PDFPAGE_Stroke()
-                .PDFPAGE_SetLineWidth(1)
-                .PDFPAGE_MoveTo(552, toppos)
-                .PDFPAGE_LineTo(552, toppos + 16)
+                .PDFPAGE_MoveTo(384, toppos)
+                .PDFPAGE_LineTo(384, toppos + 16)
                 .PDFPAGE_Stroke()
                 .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
-                .PDFPAGE_UnicodeTextBox(44, toppos + 2, 204, toppos + 16, "Reading Date", PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
-                .PDFPAGE_UnicodeTextBox(208, toppos + 2, 268, toppos + 16, "PPM", PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
-                .PDFPAGE_UnicodeTextBox(272, toppos + 2, 332, toppos + 16, "%COHb", PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
-                .PDFPAGE_UnicodeTextBox(336, toppos + 2, 550, toppos + 16, "Notes", PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
+                .PDFPAGE_UnicodeTextBox(44, toppos + 2, 92, toppos + 16, Replace(getmsg(296), ":", ""), PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
+                .PDFPAGE_UnicodeTextBox(94, toppos + 2, 254, toppos + 16, Replace(getmsg(295), ":", ""), PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
+                .PDFPAGE_UnicodeTextBox(258, toppos + 2, 382, toppos + 16, Replace(getmsg(316), ":", ""), PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
                 toppos = toppos + 16
             End If
         End With

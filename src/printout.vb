@@ -38,6 +38,16 @@ Public Class printout
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' With no gas selected, or none listed, the dialog stays open and asks for one.
+        If IsNothing(gas.SelectedItem) Then
+            Dim mymsg As Object = getmsg(320), mycaption As Object = getmsg(143)
+            If mymsg = "" Or mycaption = "" Then
+                mymsg = "You have not selected a gas"
+                mycaption = "Missing Data"
+            End If
+            MsgBox(mymsg, MsgBoxStyle.Exclamation, mycaption)
+            Exit Sub
+        End If
         ' The g_ values change only when printing; Cancel leaves them as they were.
         g_hcp = hcp.Checked
         g_pi = pi.Checked

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class translate
 
-    Dim inuse As Boolean = True
+    Dim inuse As Boolean = False
     Dim transtable As New DataTable
     Dim trans As New DataSet
 
@@ -154,6 +154,7 @@ Public Class translate
             languageid.SelectedIndex = -1
             save.Enabled = False
             clear.Enabled = False
+            inuse = False
         End If
     End Sub
 
@@ -193,7 +194,7 @@ Public Class translate
         transtable.Rows.Clear()
         trans.Tables.Clear()
         Dim sql As New System.Data.OleDb.OleDbCommand("SELECT [textfield],[formname],[labelname],[labeltext],[parent1],[parent2],[parent3] from [translation] where [languageid] = 1 order by [formname]", dbconn)
-        sql.CommandType = Data.CommandType.TableDirect
+        sql.CommandType = Data.CommandType.Text
 
         Dim da As New System.Data.OleDb.OleDbDataAdapter
         Dim dt As New DataTable
@@ -324,6 +325,7 @@ Public Class translate
         languageid.SelectedIndex = -1
         save.Enabled = False
         clear.Enabled = False
+        inuse = False
 
 
     End Sub

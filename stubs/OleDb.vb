@@ -65,8 +65,9 @@ Namespace Global.System.Data.OleDb
             Connection = conn
         End Sub
 
+        ''' <summary>With TableDirect the CommandText is a table name, as Jet reads it.</summary>
         Friend Function tosqlite() As SqliteCommand
-            Dim cmd As New SqliteCommand(jetsql(CommandText), Connection.sqlite)
+            Dim cmd As New SqliteCommand(IIf(CommandType = CommandType.TableDirect, "SELECT * FROM [" & CommandText & "]", jetsql(CommandText)), Connection.sqlite)
             For Each value As Object In Parameters.values
                 cmd.Parameters.Add(New SqliteParameter With {.Value = value})
             Next

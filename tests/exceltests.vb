@@ -55,6 +55,19 @@ Public Class exceltests
     End Sub
 
     <Fact>
+    Public Sub export_keeps_the_last_days_readings_where_dates_use_other_separators()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fi-FI")
+        Try
+            export()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Dim book As New HSSFWorkbook(New IO.FileStream(folder & "/export.xls", IO.FileMode.Open))
+        Assert.Equal("30 ppm", book.GetSheetAt(0).GetRow(5).GetCell(2).StringCellValue)
+    End Sub
+
+    <Fact>
     Public Sub export_answers_none_for_a_range_without_readings()
         gdatefrom = New Date(2025, 1, 1)
         gdateto = New Date(2025, 1, 2)

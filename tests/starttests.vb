@@ -17,6 +17,12 @@ Public Class starttests
     End Sub
 
     <Fact>
+    Public Sub checktab_reads_an_existing_table_and_refuses_a_missing_one()
+        Assert.True(checktab("patients"))
+        Assert.False(checktab("nosuchtable"))
+    End Sub
+
+    <Fact>
     Public Sub checkver_upgrades_a_version_1_file()
         sql("ALTER TABLE patients DROP COLUMN comments")
         sql("UPDATE dataversion set versionno = 1")
@@ -40,14 +46,28 @@ Public Class starttests
     End Sub
 
     <Fact>
-    Public Sub language_menu_lists_each_language_then_add_edit_with_the_current_one_green()
+    Public Sub language_menu_lists_each_language_then_add_edit_with_the_current_one_green_and_translates()
         Dim o As New outerwin
         Assert.True(o.poplangout())
         o.greenlang()
         Dim items = o.LanguageToolStripMenuItem.DropDownItems
         Assert.Equal({"English", "&Add/Edit Language(s)"}, items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
         Assert.Equal(Color.Green, items(0).ForeColor)
+        sql("UPDATE translation set labeltext = 'Quit' where textfield = 't12'")
+        answering(DialogResult.OK, Sub() o.showlang())
+        Assert.Equal("Quit", o.ExitToolStripMenuItem.Text)
         o.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub a_prepared_freeze_shows_its_snapshot_over_the_main_windows_controls()
+        Dim o As outerwin = Global.Elvavik.My.MyProject.Forms.outerwin
+        Dim before As List(Of Control) = controls(o)
+        Dim freezer As New FormFreezer(o)
+        freezer.showpic()
+        Assert.Equal(0, o.Controls.GetChildIndex(controls(o).Except(before).Single()))
+        freezer.Dispose()
+        Global.Elvavik.My.MyProject.Forms.outerwin = Nothing
     End Sub
 
     <Fact>

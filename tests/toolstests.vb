@@ -46,9 +46,11 @@ Public Class toolstests
     End Sub
 
     <Fact>
-    Public Sub addgas_refuses_a_duplicate_and_its_delete_flags_the_row()
+    Public Sub addgas_is_translated_refuses_a_duplicate_and_its_delete_flags_the_row()
+        sql("UPDATE translation set labeltext = 'Gas name:' where textfield = 't33'")
         Dim g As New addgas
-        g.Show()
+        answering(DialogResult.OK, Sub() g.Show())
+        Assert.Equal("Gas name:", g.Label1.Text)
         g.gasname.Text = "Hydrogen (H2)"
         run(g, "savebut_Click", Nothing, EventArgs.Empty)
         Assert.Equal(1.0, dcount("gasid", "gas", "gasname = 'Hydrogen (H2)'"))
