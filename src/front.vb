@@ -977,9 +977,9 @@ Public Class front
                 Exit Function
             End Try
 
-            ' The id of a new row is picked up, taking it as the highest patientid in the table, so
-            ' a later save updates that row instead of inserting another.
-            If whatdoin = 1 Or patientid = 0 Then
+            ' Only whatdoin = 1 picks up the id of a new row, taking it as the highest patientid
+            ' in the table. A plain save of a new patient leaves patientid at 0.
+            If whatdoin = 1 Then
                 patientid = dmax("patientid", "patients", Nothing)
             End If
 

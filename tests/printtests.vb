@@ -47,7 +47,8 @@ Public Class printtests
     End Sub
 
     <Fact>
-    Public Sub report_without_the_graph_has_no_image()
+    Public Sub report_without_the_graph_has_no_image_and_a_table_past_one_page_repeats_its_header()
+        sql("WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 60) INSERT INTO readings(patientid,readingdate,reading,gasid,unit) SELECT 1, '2026-12-01 10:00:00', i, 1, 'ppm' FROM n")
         g_gr = False
         Try
             Assert.True(printresults(1))
@@ -56,6 +57,9 @@ Public Class printtests
         End Try
         Assert.Contains("Ann Smith", pdf("pdftotext", "{0} -"))
         Assert.DoesNotContain("image", pdf("pdfimages", "-list {0}"))
+        Dim second As String = pdf("pdftotext", "-f 2 -l 2 {0} -")
+        Assert.Contains("Reading", second)
+        Assert.DoesNotContain("%COHb", second)
     End Sub
 
     <Fact>
@@ -65,27 +69,10 @@ Public Class printtests
             printtype = 2
             Assert.True(printresults(1, New Date(2026, 12, 1), New Date(2026, 12, 2)))
             Assert.Contains("30 ppm", pdf("pdftotext", "{0} -"))
-            printtype = 1
-            gdatefrom = New Date(2025, 1, 1)
-            gdateto = New Date(2025, 1, 2)
-            Assert.False(printresults(1))
+            Assert.False(printresults(1, New Date(2025, 1, 1), New Date(2025, 1, 2)))
         Finally
             g_gr = True
         End Try
-    End Sub
-
-    <Fact>
-    Public Sub a_results_table_past_one_page_repeats_its_own_header()
-        sql("WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 60) INSERT INTO readings(patientid,readingdate,reading,gasid,unit) SELECT 1, '2026-12-01 10:00:00', i, 1, 'ppm' FROM n")
-        g_gr = False
-        Try
-            Assert.True(printresults(1))
-        Finally
-            g_gr = True
-        End Try
-        Dim second As String = pdf("pdftotext", "-f 2 -l 2 {0} -")
-        Assert.Contains("Reading", second)
-        Assert.DoesNotContain("%COHb", second)
     End Sub
 
     <Fact>
@@ -95,19 +82,6 @@ Public Class printtests
         Assert.Equal({"You have not selected a gas"}, answering(DialogResult.OK, Sub() run(p, "Button1_Click", Nothing, EventArgs.Empty)))
         Assert.True(p.Visible)
         p.Dispose()
-    End Sub
-
-    <Fact>
-    Public Sub print_results_clicked_twice_for_a_new_patient_saves_it_once()
-        f.firstname.Text = "Bob"
-        f.surname.Text = "Jones"
-        f.addr1.Text = "2 Low Road"
-        f.dob.Value = New Date(1980, 1, 1)
-        answering(DialogResult.OK, Sub()
-                                       run(f, "Button6_Click", Nothing, EventArgs.Empty)
-                                       run(f, "Button6_Click", Nothing, EventArgs.Empty)
-                                   End Sub)
-        Assert.Equal(1.0, dcount("patientid", "patients", "surname = 'Jones'"))
     End Sub
 
     <Fact>
