@@ -18,23 +18,23 @@ Module bits
     ''' on cancel or error.
     ''' </summary>
     Public Function excelexport(ByVal patientid) As String
-        Dim diange As New SaveFileDialog
-        diange.CheckFileExists = False
-        diange.Title = "Select Filename For Exported Excel File"
-        diange.InitialDirectory = gapppos
-        diange.Filter = "Excel Files (*.xls)|*.xls"
-        diange.FilterIndex = 1
-        diange.RestoreDirectory = True
-        If diange.ShowDialog() = DialogResult.OK Then
+        Dim savefile As New SaveFileDialog
+        savefile.CheckFileExists = False
+        savefile.Title = "Select Filename For Exported Excel File"
+        savefile.InitialDirectory = gapppos
+        savefile.Filter = "Excel Files (*.xls)|*.xls"
+        savefile.FilterIndex = 1
+        savefile.RestoreDirectory = True
+        If savefile.ShowDialog() = DialogResult.OK Then
             Dim patrow As DataRow
             Dim invrow As DataRow
             Dim dadapter As OleDbDataAdapter
             Dim ddt As DataTable
             Dim dds As DataSet
             Dim dbcombicomm As OleDbCommand
-            Dim expobject, expworkbook, exprange, exprangesheet As Object
+            Dim expobject, expworkbooks, exprange, exprangesheet As Object
             Dim arr() As String
-            Dim appname As String
+            Dim sheetname As String
             Dim fclosing As Boolean
             Dim currcell As Integer
             Dim resval As DialogResult
@@ -48,26 +48,25 @@ Module bits
             Dim othersearch As String
             othersearch = ""
             pgnum = 0
-            Dim gaslist As Object
             Dim unitlist As Object
+            Dim gaslist As Object
             Dim curgasid As Long
             Dim curunit As String
             Dim sheetno, cgas As Integer
-            Dim sheetname As Object
-            Dim exobj As Object
+            Dim expworkbook As Object
             Dim currfiledir As Object = Nothing
 
             'sort units for search
-            gaslist = Split(gunits, "|")
-            ' gaslist holds the units and unitlist holds the gas ids. They are paired by position,
-            ' so gunits and ggasids must list the same number of entries in the same order.
-            unitlist = Split(ggasids, "|")
+            unitlist = Split(gunits, "|")
+            ' The units and the gas ids are paired by position, so gunits and ggasids must list the
+            ' same number of entries in the same order.
+            gaslist = Split(ggasids, "|")
             'split options selected
-            For cgas = 0 To gaslist.length - 1
+            For cgas = 0 To unitlist.length - 1
                 If othersearch = "" Then
-                    othersearch = "(readings.gasid = " & unitlist(cgas).ToString & " and readings.[unit] = " & ssql(gaslist(cgas).ToString, "text") & ")"
+                    othersearch = "(readings.gasid = " & gaslist(cgas).ToString & " and readings.[unit] = " & ssql(unitlist(cgas).ToString, "text") & ")"
                 Else
-                    othersearch = othersearch & " OR (readings.gasid = " & unitlist(cgas).ToString & " and readings.[unit] = " & ssql(gaslist(cgas).ToString, "text") & ")"
+                    othersearch = othersearch & " OR (readings.gasid = " & gaslist(cgas).ToString & " and readings.[unit] = " & ssql(unitlist(cgas).ToString, "text") & ")"
                 End If
             Next
             If Not othersearch = "" Then
@@ -127,14 +126,14 @@ dostart:
             currcell = 0 'start at first column of excel
             ' pgnum is reused from this point as the row number on the current sheet.
             pgnum = 0 'header row
-            appname = "" 'app name read from excel db
+            sheetname = "" 'sheet name: gas and unit
             curgasid = 0 'gasid for this reading
             curunit = "" 'unit for this reading
             cgas = 0
             With expobject
-                expworkbook = .workbooks
+                expworkbooks = .workbooks
                 .Visible = 0 'hide excel
-                exobj = .Workbooks.Add 'add empty workbook
+                expworkbook = .Workbooks.Add 'add empty workbook
             End With
             lastrow = -1
             For Each patrow In ddt.Rows 'for each record
@@ -148,9 +147,9 @@ dostart:
                     ' Sheets the new workbook already has are reused first, in index order. Only
                     ' once cgas passes the last existing sheet does the failed lookup fall through
                     ' to adding a new one.
-                    exprangesheet = exobj.worksheets(cgas)
+                    exprangesheet = expworkbook.worksheets(cgas)
                     If Not Err.Number = 0 Then
-                        exprangesheet = exobj.worksheets.Add
+                        exprangesheet = expworkbook.worksheets.Add
                     End If
                     Err.Number = 0
                     On Error GoTo nogo
@@ -160,17 +159,17 @@ dostart:
                     ' column A.
                     pgnum = 4
                 End If
-                appname = dlookup("gasname", "gas", "gasid = " & patrow("gasid")) & " (" & patrow("unit") & ")"
-                appname = appname.Replace("/", "")
-                appname = appname.Replace("\", "")
-                appname = appname.Replace("*", "")
-                appname = appname.Replace("?", "")
-                appname = appname.Replace("[", "")
-                appname = appname.Replace("]", "")
+                sheetname = dlookup("gasname", "gas", "gasid = " & patrow("gasid")) & " (" & patrow("unit") & ")"
+                sheetname = sheetname.Replace("/", "")
+                sheetname = sheetname.Replace("\", "")
+                sheetname = sheetname.Replace("*", "")
+                sheetname = sheetname.Replace("?", "")
+                sheetname = sheetname.Replace("[", "")
+                sheetname = sheetname.Replace("]", "")
                 ' Excel rejects the removed characters in sheet names and allows at most 31
                 ' characters, so the name is cut to fit.
-                appname = Left(appname, 31)
-                exprangesheet.Name = "" & appname
+                sheetname = Left(sheetname, 31)
+                exprangesheet.Name = sheetname
                 With exprangesheet
                     .Rows("1:1").Font.Bold = True
                     .cells(1, 1).Value = ("Patient: " & Trim(Trim(patrow("firstname")) & " " & Trim(patrow("surname"))))
@@ -206,7 +205,7 @@ dostart:
             ' Alerts are switched off so SaveAs overwrites a file already chosen in the dialog
             ' without Excel asking again.
             expobject.Application.DisplayAlerts = False
-            exobj.SaveAs(filename:=diange.FileName)
+            expworkbook.SaveAs(filename:=savefile.FileName)
             expobject.Application.DisplayAlerts = True
             ' COM wrappers for intermediate objects such as Rows or Columns are only released when
             ' finalised. Collecting, waiting for finalisers and collecting again frees them so
@@ -217,11 +216,11 @@ dostart:
             GC.WaitForPendingFinalizers()
             If Not IsNothing(exprangesheet) Then System.Runtime.InteropServices.Marshal.FinalReleaseComObject(exprangesheet)
             exprangesheet = Nothing
-            exobj.Close(SaveChanges:=False)
-            System.Runtime.InteropServices.Marshal.FinalReleaseComObject(exobj)
-            exobj = Nothing
+            expworkbook.Close(SaveChanges:=False)
             System.Runtime.InteropServices.Marshal.FinalReleaseComObject(expworkbook)
             expworkbook = Nothing
+            System.Runtime.InteropServices.Marshal.FinalReleaseComObject(expworkbooks)
+            expworkbooks = Nothing
 
             expobject.Quit()
             System.Runtime.InteropServices.Marshal.FinalReleaseComObject(expobject)
@@ -234,7 +233,7 @@ dostart:
             Next
             On Error GoTo 0
 
-            Return diange.FileName
+            Return savefile.FileName
             Exit Function
 nogo:
             MsgBox(Err.Description & vbNewLine & vbNewLine & "Cannot export to Excel", MsgBoxStyle.Exclamation, "Error During Export")
@@ -243,7 +242,7 @@ nogo:
             ' failure here is skipped too.
             On Error GoTo -1
             On Error Resume Next
-            exobj.Close(SaveChanges:=False)
+            expworkbook.Close(SaveChanges:=False)
             expobject.Quit()
             System.Runtime.InteropServices.Marshal.FinalReleaseComObject(expobject)
             expobject = Nothing
