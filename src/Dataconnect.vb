@@ -30,10 +30,8 @@ Start:
         fname.Filter = "GMD File (*.gmd)|*.gmd"
         fname.FilterIndex = 1
         fname.RestoreDirectory = True
-        Dim f As Boolean
         If fname.ShowDialog() = DialogResult.OK Then
-            f = saveloc(fname.FileName, Nothing)
-            If f Then Return True Else Return False
+            Return saveloc(fname.FileName, Nothing)
         Else
             Return False
         End If

@@ -15,12 +15,9 @@ Public Class addgas
         Dim sqlcompanies As OleDbCommand
         Dim dtb As DataTable
         Dim dst As DataSet
-        Dim tmpstring As String
 
         dtb = New DataTable
         dst = New DataSet
-
-        tmpstring = ""
 
         sqlcompanies = New OleDbCommand("select [labelname],[labeltext],[parent1],[parent2],[parent3] from [translation] where [languageid] = " & glanguageid & " and formname = 'addgas' order by [parent1],[parent2],[parent3],[labelname]", dbconn)
         sqlcompanies.CommandType = CommandType.Text

@@ -27,23 +27,12 @@ Module bits
         savefile.RestoreDirectory = True
         If savefile.ShowDialog() = DialogResult.OK Then
             Dim patrow As DataRow
-            Dim invrow As DataRow
             Dim dadapter As OleDbDataAdapter
             Dim ddt As DataTable
-            Dim dds As DataSet
             Dim dbcombicomm As OleDbCommand
-            Dim expobject, expworkbooks, exprange, exprangesheet As Object
-            Dim arr() As String
+            Dim expobject, expworkbooks, exprangesheet As Object
             Dim sheetname As String
-            Dim fclosing As Boolean
-            Dim currcell As Integer
-            Dim resval As DialogResult
             Dim lastrow As Object
-            Dim currangefrom, currangeto As String
-            Dim printfilenam As Object
-            Dim sqlls As String
-            Dim buttquan As Object
-            Dim abort As Boolean
             Dim pgnum As Integer
             Dim othersearch As String
             othersearch = ""
@@ -52,9 +41,8 @@ Module bits
             Dim gaslist As Object
             Dim curgasid As Long
             Dim curunit As String
-            Dim sheetno, cgas As Integer
+            Dim cgas As Integer
             Dim expworkbook As Object
-            Dim currfiledir As Object = Nothing
 
             'sort units for search
             unitlist = Split(gunits, "|")
@@ -76,8 +64,6 @@ Module bits
             'do db part
             dbcombicomm = New OleDbCommand("SELECT patients.title, patients.surname, patients.firstname, patients.addr1, patients.addr2, patients.addr3, patients.addr4, patients.addr5, patients.postcode, patients.sex, patients.patientno, patients.dob, readings.readingdate, readings.readingid, readings.reading, readings.deleted, patients.patientid, readings.gasid, readings.unit FROM patients INNER JOIN readings ON patients.patientid = readings.patientid WHERE readings.deleted = 0 And readings.patientid = " & patientid & " and readings.readingdate between #" & Format(CDate(gdatefrom & " 00:00"), "MM\/dd\/yyyy HH\:mm") & "# and #" & Format(CDate(gdateto & " 23:59"), "MM\/dd\/yyyy HH\:mm") & "# " & othersearch & " ORDER BY readings.gasid, readings.[unit], readings.readingdate, readings.readingid", dbconn)
             dbcombicomm.CommandType = CommandType.Text
-            sqlls = ""
-            buttquan = ""
             dadapter = New OleDbDataAdapter
             ddt = New DataTable
             dadapter.SelectCommand = dbcombicomm
@@ -103,7 +89,6 @@ dostart:
             On Error Resume Next
             expobject = GetObject(, "Excel.Application")
             If Not Err.Number = 0 Then
-                abort = False
                 Err.Clear()
                 On Error GoTo nogo
                 expobject = CreateObject("Excel.Application") 'start excel
@@ -123,7 +108,6 @@ dostart:
                 End If
             End If
             On Error GoTo nogo
-            currcell = 0 'start at first column of excel
             ' pgnum is reused from this point as the row number on the current sheet.
             pgnum = 0 'header row
             sheetname = "" 'sheet name: gas and unit
@@ -351,7 +335,6 @@ nogo:
         Dim xerr As OleDbException
         Dim cnt As Object
         Dim selval As Object
-        Dim passid As Object
 
         'populates a combo with a list
 
@@ -657,15 +640,13 @@ outofit:
     Function poplist(ByVal sqlstr As String, ByVal cont As DataGridView) As Boolean
         Dim dbcombicomm As OleDbCommand
         Dim dadapter As OleDbDataAdapter
-        Dim dr As DataRow
-        Dim ddt, ddts As DataTable
+        Dim ddt As DataTable
         Dim xerr As OleDbException
 
         dbcombicomm = New OleDbCommand(sqlstr, dbconn)
         dbcombicomm.CommandType = CommandType.Text
         dadapter = New OleDbDataAdapter
         ddt = New DataTable
-        ddts = New DataTable
         dadapter.SelectCommand = dbcombicomm
 
         ' The grid is unbound before filling, so a failed query leaves it empty rather than
@@ -689,7 +670,6 @@ outofit:
         dbcombicomm.Dispose() : dbcombicomm = Nothing
         dadapter.Dispose() : dadapter = Nothing
         ddt.Dispose() : ddt = Nothing
-        ddts.Dispose() : ddts = Nothing
 
         Return True
         Exit Function
@@ -697,7 +677,6 @@ outofit:
 
     Public Function ssql(ByVal valin, ByVal typein) As String
         Dim outval As Object
-        Dim st1 As String
         outval = ""
 
         ' Null or blank input always gives "null" whatever the type. A type not listed below gives
@@ -1412,7 +1391,6 @@ outofit:
     Public Function setlang(ByVal lang) As Boolean
         Dim manfc As Object
         Dim manfrom As String
-        Dim manto As Object
 
         glanguageid = dlookup("languageid", "languages", "[language] = " & ssql(lang, "text"))
 
@@ -1421,7 +1399,6 @@ outofit:
         manfrom = My.Computer.FileSystem.ReadAllText(gapppos & "\config.cfg")
         If Not IsNothing(manfrom) And Not manfrom = "" Then
             If InStr(1, manfrom, vbNewLine) > 0 Then
-                manto = Mid(manfrom, InStr(1, manfrom, vbNewLine) + 1)
                 manfc = Mid(manfrom, 1, InStr(1, manfrom, vbNewLine) - 1)
                 saveloc(manfc, Nothing)
             End If

@@ -21,15 +21,12 @@ Public Class front
         ' set help Index to the form
         HelpProvider1.SetHelpKeyword(Me, 2)
 
-        Dim tmpret As Boolean
-
         ' Setting ignoreme to 1 stops change handlers from marking the patient as edited while the
         ' form is filled. poplang sets it back to 0 itself, so it is already 0 before the end of
         ' this method.
         ignoreme = 1
 
-        tmpret = poplist("SELECT patientid,firstname,surname,addr1 from patients where deleted = 0 order by surname", custlist)
-        If tmpret Then
+        If poplist("SELECT patientid,firstname,surname,addr1 from patients where deleted = 0 order by surname", custlist) Then
             resetlist()
         End If
 
@@ -130,7 +127,6 @@ Public Class front
 
         Dim t As DataTable = New DataTable()
         Dim ds As DataSet = New DataSet()
-        Dim sql As String = ""
         Dim adapter As New OleDb.OleDbDataAdapter()
 
         Dim cmd As New OleDb.OleDbCommand("select [labelname],[labeltext],[parent1],[parent2],[parent3],[parent4] from [translation] where [languageid] = " & glanguageid & " and formname = 'front' order by [parent1],[parent2],[parent3],[labelname]", dbconn)
@@ -556,9 +552,7 @@ Public Class front
 
         mysql = mysql & mycriteria & " order by surname"
 
-        Dim tmpret As Boolean
-        tmpret = poplist(mysql, custlist)
-        If tmpret Then
+        If poplist(mysql, custlist) Then
             resetlist()
         End If
 
@@ -583,9 +577,7 @@ Public Class front
 
             filter_surname.Text = ""
 
-            Dim tmpret As Boolean
-            tmpret = poplist("SELECT patientid,firstname,surname,addr1 from patients where deleted = 0 order by surname", custlist)
-            If tmpret Then
+            If poplist("SELECT patientid,firstname,surname,addr1 from patients where deleted = 0 order by surname", custlist) Then
                 resetlist()
             End If
 
@@ -692,10 +684,8 @@ Public Class front
 
         Dim t As DataTable = New DataTable()
         Dim ds As DataSet = New DataSet()
-        Dim sql As String = ""
         Dim adapter As New OleDb.OleDbDataAdapter()
         Dim thisrow As DataRow
-        Dim age
 
         Dim cmd As New OleDb.OleDbCommand("select * from patients where patientid = " & patientid, dbconn)
         cmd.CommandType = CommandType.Text
@@ -782,13 +772,10 @@ Public Class front
             Button8.Visible = True
         End If
 
-        age = 18
-
         If Not IsDBNull(thisrow("dob")) Then
             ' Reassigned as a short date so any time part of the stored value is dropped from the
             ' picker text.
             dob.Text = Format(thisrow("dob"), "short date")
-            age = DateDiff("y", thisrow("dob"), Now())
         End If
 
         ds.Dispose()
@@ -808,13 +795,11 @@ Public Class front
     End Sub
 
     Public Sub poptests(Optional ByVal gasidin = 0)
-        Dim tmpret As Boolean
-        tmpret = popcombofunc("SELECT DISTINCT gas.gasid,gas.gasname from gas inner join readings on gas.gasid = readings.gasid where readings.deleted <> -1 and readings.patientid = " & patientid, filter_gas, "filtergas_" & gasidin)
+        popcombofunc("SELECT DISTINCT gas.gasid,gas.gasname from gas inner join readings on gas.gasid = readings.gasid where readings.deleted <> -1 and readings.patientid = " & patientid, filter_gas, "filtergas_" & gasidin)
     End Sub
 
     Public Sub poptests2()
 
-        Dim tmpret As Boolean
         Dim mysql As String
 
         ' Index 0 of filter_gas counts as no gas chosen and empties the grid. The reading and unit
@@ -823,8 +808,7 @@ Public Class front
         If filter_gas.SelectedIndex > 0 Then
             mysql = "SELECT readingid, gas.gasname, readingdate, reading & " & Chr(34) & " " & Chr(34) & " & [unit] from readings inner join gas on readings.gasid = gas.gasid where patientid = " & patientid & " and readings.deleted <> -1 and readings.gasid = " & CType(filter_gas.SelectedItem, ValueDescriptionPair).Value & " order by gasname, readingdate desc"
 
-            tmpret = poplist(mysql, readings)
-            If tmpret Then
+            If poplist(mysql, readings) Then
                 resettests()
 
                 If readings.Rows.Count > 0 Then

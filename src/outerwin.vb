@@ -35,10 +35,6 @@ Public Class outerwin
         PictureBox2.Top = PictureBox1.Bottom - 72
         PictureBox3.Left = Me.ClientSize.Width - 10 - PictureBox3.Width
         PictureBox3.Top = Me.ClientRectangle.Top + MenuStrip1.Height + 10
-        Dim temp1, temp2 As Object
-        temp1 = (Me.Width - ClientSize.Width) / 2
-        temp2 = Me.Height - ClientSize.Height - temp1
-
         ' This centres the logo in the area right of PictureBox1. Example: client width 784 gives
         ' 80 + 352 - 290 = 142.
         PictureBox6.Left = PictureBox1.Right + ((ClientSize.Width - PictureBox1.Width) / 2) - (PictureBox6.Width / 2)
@@ -140,10 +136,8 @@ Public Class outerwin
     Private Sub outerwin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim pic As splash
-        Dim thisfile As Boolean
         ' The splash is modal and appears only when Splash.png exists beside the executable.
-        thisfile = checkfile(Application.StartupPath & "\Splash.png")
-        If thisfile = True Then
+        If checkfile(Application.StartupPath & "\Splash.png") Then
             pic = New splash()
             pic.ShowDialog()
             pic.Dispose()

@@ -380,7 +380,6 @@ Module printbits
                 ' turned off. patients.comments is repeated on every row of the join, so either
                 ' row gives the same text.
                 If Not IsDBNull(r.Item("comments")) Then
-                    v = 16
                     v = gettextheight(r.Item("comments"), 510)
                     ' Keep at least one line of height. The extra 16 in the box holds the caption.
                     If v < 16 Then v = 16

@@ -111,7 +111,6 @@ Public Class translate
             'have permission to save, get id
             newid = 0
 
-            query = New System.Data.OleDb.OleDbCommand()
             ' The visible text box is what marks a new language. Its id is read back as the
             ' highest languageid stored under that name.
             If languagetext.Visible = True Then
@@ -198,7 +197,6 @@ Public Class translate
 
         Dim da As New System.Data.OleDb.OleDbDataAdapter
         Dim dt As New DataTable
-        Dim dt2 As New DataTable
         da.SelectCommand = sql
 
         'catches any error we might have....
@@ -216,7 +214,6 @@ Public Class translate
             dt = Nothing
             Exit Sub
         End Try
-        Dim x As Object
         For Each row In dt.Rows
             ' Rows without a textfield are skipped, since that key is needed to write the row
             ' back.
@@ -225,8 +222,7 @@ Public Class translate
                 newRow(0) = row(0).ToString.Replace("t", "")
                 If IsDBNull(row(1)) = False Then
                     newRow(1) = row(1)
-                    x = row(1)
-                    Select Case x
+                    Select Case row(1)
                         Case "front"
                             newRow(2) = "Patients"
                         Case "outerwin"
