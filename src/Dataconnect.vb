@@ -8,13 +8,13 @@ Module dataconnect
     Public Function getdata() As Boolean
 Start:
 
-        Dim dx As Object
-        dx = checkloc()
-        If Not dx = "" Then
-            If Not connectdata(dx) Then
+        Dim datapath As Object
+        datapath = checkloc()
+        If Not datapath = "" Then
+            If Not connectdata(datapath) Then
                 If finddata() Then GoTo Start Else Return False
             Else
-                gdatapos = dx
+                gdatapos = datapath
                 Return True
             End If
         Else

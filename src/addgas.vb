@@ -12,16 +12,16 @@ Public Class addgas
     Sub poplang()
         'add translations by default language
         Dim dta As New OleDb.OleDbDataAdapter
-        Dim sqlcompanies As OleDbCommand
+        Dim cmd As OleDbCommand
         Dim dtb As DataTable
         Dim dst As DataSet
 
         dtb = New DataTable
         dst = New DataSet
 
-        sqlcompanies = New OleDbCommand("select [labelname],[labeltext],[parent1],[parent2],[parent3] from [translation] where [languageid] = " & glanguageid & " and formname = 'addgas' order by [parent1],[parent2],[parent3],[labelname]", dbconn)
-        sqlcompanies.CommandType = CommandType.Text
-        dta.SelectCommand = sqlcompanies
+        cmd = New OleDbCommand("select [labelname],[labeltext],[parent1],[parent2],[parent3] from [translation] where [languageid] = " & glanguageid & " and formname = 'addgas' order by [parent1],[parent2],[parent3],[labelname]", dbconn)
+        cmd.CommandType = CommandType.Text
+        dta.SelectCommand = cmd
         Try
             dta.Fill(dst) 'this connects to a data source and populates a previously defined set of data tables
         Catch ex As OleDbException
@@ -31,8 +31,8 @@ Public Class addgas
             dst = Nothing
             dtb.Dispose()
             dtb = Nothing
-            sqlcompanies.Dispose()
-            sqlcompanies = Nothing
+            cmd.Dispose()
+            cmd = Nothing
             dta.Dispose()
             dta = Nothing
             Exit Sub
@@ -74,23 +74,23 @@ Public Class addgas
         dst = Nothing
         dtb.Dispose()
         dtb = Nothing
-        sqlcompanies.Dispose()
-        sqlcompanies = Nothing
+        cmd.Dispose()
+        cmd = Nothing
         dta.Dispose()
         dta = Nothing
     End Sub
     Private Sub savebut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles savebut.Click
         Dim res As Object
-        Dim tmpstring As String = ""
-        Dim tmpstring2 As String = ""
-        tmpstring2 = bits.getmsg(143)
-        If tmpstring2 = "" Then tmpstring2 = "Missing Data"
+        Dim mymsg As String = ""
+        Dim mycaption As String = ""
+        mycaption = bits.getmsg(143)
+        If mycaption = "" Then mycaption = "Missing Data"
         ' Blank or whitespace-only input is rejected here, but the untrimmed text is what gets
         ' looked up and inserted.
         If IsNothing(Me.gasname.Text) Or Trim(Me.gasname.Text) = "" Then
-            tmpstring = bits.getmsg(309)
-            If tmpstring = "" Then tmpstring = "You have not entered a gas"
-            MsgBox(tmpstring, MsgBoxStyle.Exclamation, tmpstring2)
+            mymsg = bits.getmsg(309)
+            If mymsg = "" Then mymsg = "You have not entered a gas"
+            MsgBox(mymsg, MsgBoxStyle.Exclamation, mycaption)
             Me.gasname.Focus()
         Else
             ' Only live gases count as duplicates, so a deleted gas's name can be added again as a
@@ -108,13 +108,13 @@ Public Class addgas
                     cmd.ExecuteNonQuery()
                     valueback = bits.dmax("gasid", "gas", Nothing)
                 Catch
-                    tmpstring = bits.getmsg(150)
-                    tmpstring2 = bits.getmsg(149)
-                    If tmpstring = "" Or tmpstring2 = "" Then
-                        tmpstring = "Error saving data, please restart the Breath Gas Analysis Software and try again"
-                        tmpstring2 = "Error"
+                    mymsg = bits.getmsg(150)
+                    mycaption = bits.getmsg(149)
+                    If mymsg = "" Or mycaption = "" Then
+                        mymsg = "Error saving data, please restart the Breath Gas Analysis Software and try again"
+                        mycaption = "Error"
                     End If
-                    MsgBox(tmpstring, MsgBoxStyle.Exclamation, tmpstring2)
+                    MsgBox(mymsg, MsgBoxStyle.Exclamation, mycaption)
                 End Try
                 cmd.Dispose()
             End If
@@ -129,15 +129,15 @@ Public Class addgas
 
     Private Sub curgas_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles curgas.SelectedIndexChanged
         Dim cmd As OleDbCommand
-        Dim tmpstring As String = ""
-        Dim tmpstring2 As String = ""
-        tmpstring2 = bits.getmsg(147)
-        If tmpstring2 = "" Then tmpstring2 = "Are you sure?"
-        tmpstring = bits.getmsg(310)
-        If tmpstring = "" Then tmpstring = "Are you sure you want to delete this gas?"
+        Dim mymsg As String = ""
+        Dim mycaption As String = ""
+        mycaption = bits.getmsg(147)
+        If mycaption = "" Then mycaption = "Are you sure?"
+        mymsg = bits.getmsg(310)
+        If mymsg = "" Then mymsg = "Are you sure you want to delete this gas?"
         If Me.curgas.SelectedIndex > -1 Then
             ' Answering No leaves before the list is reloaded.
-            If MsgBox(tmpstring, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, tmpstring2) = MsgBoxResult.No Then Exit Sub
+            If MsgBox(mymsg, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, mycaption) = MsgBoxResult.No Then Exit Sub
             ' Gases are never removed from the table. The row is flagged with deleted = -1, and
             ' every list query here excludes it with deleted <> -1.
             cmd = New OleDbCommand("UPDATE gas set deleted = -1 where gasid = ?", dbconn)
@@ -147,13 +147,13 @@ Public Class addgas
             Try
                 cmd.ExecuteNonQuery()
             Catch
-                tmpstring = bits.getmsg(150)
-                tmpstring2 = bits.getmsg(149)
-                If tmpstring = "" Or tmpstring2 = "" Then
-                    tmpstring = "Error saving data, please restart the Breath Gas Analysis Software and try again"
-                    tmpstring2 = "Error"
+                mymsg = bits.getmsg(150)
+                mycaption = bits.getmsg(149)
+                If mymsg = "" Or mycaption = "" Then
+                    mymsg = "Error saving data, please restart the Breath Gas Analysis Software and try again"
+                    mycaption = "Error"
                 End If
-                MsgBox(tmpstring, MsgBoxStyle.Exclamation, tmpstring2)
+                MsgBox(mymsg, MsgBoxStyle.Exclamation, mycaption)
             End Try
             cmd.Dispose()
         End If

@@ -321,11 +321,11 @@ Public Class outerwin
         Dim ds As New DataSet
         Dim myquery As String = ""
 
-        Dim comtest As OleDb.OleDbCommand = New OleDb.OleDbCommand(
+        Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand(
          "select [labelname],[labeltext],[parent1],[parent2],[parent3] from [translation] where [languageid] = " & glanguageid & " and formname = 'outerwin' order by [parent1],[parent2],[parent3],[labelname]", dbconn
             )
-        comtest.CommandType = CommandType.Text
-        adapter1.SelectCommand = comtest
+        cmd.CommandType = CommandType.Text
+        adapter1.SelectCommand = cmd
 
         Try
             ' Only an OleDbException is caught here. The menus then keep their current text.
@@ -337,8 +337,8 @@ Public Class outerwin
             tempdt.Dispose()
             tempdt = Nothing
 
-            comtest.Dispose()
-            comtest = Nothing
+            cmd.Dispose()
+            cmd = Nothing
 
             adapter1.Dispose()
             adapter1 = Nothing
@@ -370,8 +370,8 @@ Public Class outerwin
         tempdt.Dispose()
         tempdt = Nothing
 
-        comtest.Dispose()
-        comtest = Nothing
+        cmd.Dispose()
+        cmd = Nothing
 
         adapter1.Dispose()
         adapter1 = Nothing
@@ -389,7 +389,7 @@ Public Class outerwin
     ''' <summary>
     ''' curtimer fires after 500 ms and restores the cursor set by the show routines.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles curtimer.Tick
+    Private Sub curtimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles curtimer.Tick
         Me.Cursor = Cursors.Default
         curtimer.Enabled = False
     End Sub

@@ -14,8 +14,8 @@ Module printbits
     Public Function printresults(ByVal patientid As Object, Optional ByVal datefrom As Object = Nothing, Optional ByVal dateto As Object = Nothing) As Boolean
         ' Languages flagged as unicode switch to a font with wider glyph coverage.
         Dim unicode As Boolean = dlookup("uni", "languages", "languageid = " & glob.glanguageid)
-        Dim uni As Object = "Arial"
-        If unicode Then uni = "Arial Unicode MS"
+        Dim fontname As Object = "Arial"
+        If unicode Then fontname = "Arial Unicode MS"
         ' gdoc stays empty unless the report gets past the query, so a failed run leaves no file
         ' path for the caller.
         glob.gdoc = ""
@@ -153,9 +153,9 @@ Module printbits
                     .PDFPAGE_Rectangle(126, 108 + topp - 68, 126 + 80, 116 + topp - 68)
                     .PDFPAGE_Fill()
                     .PDFPAGE_SetRGBColorFill(0, 0, 0)
-                    .PDFPAGE_SetActiveFont(uni, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                    .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                     .PDFPAGE_UnicodeTextBox(126, 104 + topp - 68, 126 + 80, 116 + topp - 68, getmsg(206), PDFCreatorPilot3Lib.TxHorJust.Tx_Center, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
-                    .PDFPAGE_SetActiveFont(uni, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                    .PDFPAGE_SetActiveFont(fontname, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                     Dim line1 As String
                     line1 = ""
                     If Not IsDBNull(r.Item("firstname")) Then
@@ -194,7 +194,7 @@ Module printbits
                     End If
                 End If
             Else
-                .PDFPAGE_SetActiveFont(uni, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                 .PDFPAGE_UnicodeTextBox(42, 104 + topp - 68, 42 + 248, 116 + topp - 68, getmsg(282), PDFCreatorPilot3Lib.TxHorJust.Tx_Center, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
             End If
             ' The clinic box is 238 wide, from x = 314 to 552, and 92 high, from 42 + topp to 134
@@ -209,9 +209,9 @@ Module printbits
                 .PDFPAGE_Fill()
                 .PDFPAGE_SetRGBColorFill(0, 0, 0)
                 .PDFPAGE_SetLineWidth(1)
-                .PDFPAGE_SetActiveFont(uni, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                 .PDFPAGE_UnicodeTextBox(378, 36 + topp, 378 + 120, 50 + topp, getmsg(207), PDFCreatorPilot3Lib.TxHorJust.Tx_Center, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
-                .PDFPAGE_SetActiveFont(uni, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                .PDFPAGE_SetActiveFont(fontname, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                 If dlookup("surgery", "siteinfo") <> "" Then
                     .PDFPAGE_UnicodeTextBox(316, 44 + topp, 316 + 234, 60 + topp, dlookup("surgery", "siteinfo"), PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_BOTTOM)
                 End If
@@ -244,11 +244,11 @@ Module printbits
             toppos = toppos + gaplength + 14
             .PDFPAGE_Rectangle(42, toppos, 384, (toppos + 20))
             .PDFPAGE_Stroke()
-            .PDFPAGE_SetActiveFont(uni, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+            .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
             .PDFPAGE_UnicodeTextBox(44, toppos + 2, 80, toppos + 18, getmsg(315), PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_BOTTOM)
-            .PDFPAGE_SetActiveFont(uni, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+            .PDFPAGE_SetActiveFont(fontname, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
             .PDFPAGE_UnicodeTextBox(82, toppos + 2, 382, toppos + 18, dlookup("gasname", "gas", "gasid = " & r.Item("gasid")), PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_BOTTOM)
-            .PDFPAGE_SetActiveFont(uni, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+            .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
             ' The table header starts 10 points below the 20-high gas box, at 196 + topp.
             toppos = toppos + 30
             If glob.g_tr Then
@@ -291,7 +291,7 @@ Module printbits
                     ' Start a new page when the next 16-high row would pass y = 805, which is 27
                     ' points above 832. addpage resets toppos and draws its own header row first.
                     If toppos + v > 832 - 27 Then
-                        addpage("results", pdf, uni)
+                        addpage("results", pdf, fontname)
                         ' The first row on each page gets a black top rule that joins the header.
                         ' Later rows get grey separators. reccount keeps counting across pages.
                         rowctr = 0
@@ -311,7 +311,7 @@ Module printbits
                     End If
                     .PDFPAGE_Stroke()
                     .PDFPAGE_SetRGBColor(0, 0, 0)
-                    .PDFPAGE_SetActiveFont(uni, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                    .PDFPAGE_SetActiveFont(fontname, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                     .PDFPAGE_UnicodeTextBox(44, toppos + 2, 94, toppos + v, reccount, PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
                     If Not IsDBNull(r.Item("readingdate")) Then
                         .PDFPAGE_UnicodeTextBox(94, toppos + 2, 254, toppos + v, r.Item("readingdate"), PDFCreatorPilot3Lib.TxHorJust.Tx_Left, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
@@ -356,13 +356,13 @@ Module printbits
                 ' The chart needs 200 points. If it would pass 805 it goes at the top of a new
                 ' page with no table header.
                 If toppos + 200 > 805 Then
-                    addpage(Nothing, pdf, uni)
+                    addpage(Nothing, pdf, fontname)
                 End If
                 .PDFPAGE_ShowImage(img, 43, toppos + 1, 500, 200, 0)
                 .PDFPAGE_Rectangle(42, toppos, 42 + 510, (toppos + 200 - 20))
                 .PDFPAGE_Stroke()
                 toppos = toppos + 200 + 10
-                .PDFPAGE_SetActiveFont(uni, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                 ' toppos is now chart top + 210, so the unit label sits at chart top + 90 and the
                 ' caption fills the last 56 points.
                 .PDFPAGE_UnicodeTextOut(70, toppos - 120, 70 + 20, glob.gunit)
@@ -384,7 +384,7 @@ Module printbits
                     ' Keep at least one line of height. The extra 16 in the box holds the caption.
                     If v < 16 Then v = 16
                     If toppos + v + 16 > 805 Then
-                        addpage(Nothing, pdf, uni)
+                        addpage(Nothing, pdf, fontname)
                     End If
                     .PDFPAGE_Rectangle(42, toppos, 552, toppos + v + 16)
                     .PDFPAGE_Stroke()
@@ -394,9 +394,9 @@ Module printbits
                     .PDFPAGE_Fill()
                     .PDFPAGE_SetRGBColorFill(0, 0, 0)
                     .PDFPAGE_SetLineWidth(1)
-                    .PDFPAGE_SetActiveFont(uni, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                    .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                     .PDFPAGE_UnicodeTextBox(267, toppos - 4, 267 + 60, toppos + 16, "" & getmsg(328), PDFCreatorPilot3Lib.TxHorJust.Tx_Center, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
-                    .PDFPAGE_SetActiveFont(uni, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
+                    .PDFPAGE_SetActiveFont(fontname, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                     ' The height argument works out to v + 16.
                     .PDFPAGE_UnicodeTextOutBox(44, (toppos + 16), 10, 506, (toppos + 16 + v - toppos), r.Item("comments"))
                 End If

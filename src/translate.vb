@@ -79,10 +79,10 @@ Public Class translate
             Dim newid As Long
             Dim i As Long
             Dim query As System.Data.OleDb.OleDbCommand
-            Dim incompleter As Boolean
+            Dim incomplete As Boolean
             If CType(languageid.SelectedItem, ValueDescriptionPair).Value = 0 Then
-                incompleter = IsNothing(languagetext.Text) Or languagetext.Text = ""
-                If incompleter = True Then
+                incomplete = IsNothing(languagetext.Text) Or languagetext.Text = ""
+                If incomplete = True Then
                     MsgBox("You have not entered a language identifier", MsgBoxStyle.Exclamation, "No Language Identifier")
                     Exit Sub
                 End If
@@ -90,16 +90,16 @@ Public Class translate
 
             'check for incomplete translation
             For i = 0 To translation.Rows.Count - 1
-                incompleter = IsNothing(translation.Rows(i).Cells(4).Value) Or IsDBNull(translation.Rows(i).Cells(4).Value)
-                If incompleter = True Then
+                incomplete = IsNothing(translation.Rows(i).Cells(4).Value) Or IsDBNull(translation.Rows(i).Cells(4).Value)
+                If incomplete = True Then
                     If MsgBox("You have not entered a complete translation, ok to continue saving?", MsgBoxStyle.Exclamation + vbYesNo, "Ok to continue?") = vbNo Then
                         Exit Sub
                     Else
                         Exit For
                     End If
                 End If
-                incompleter = (translation.Rows(i).Cells(4).Value = "")
-                If incompleter = True Then
+                incomplete = (translation.Rows(i).Cells(4).Value = "")
+                If incomplete = True Then
                     If MsgBox("You have not entered a complete translation, ok to continue saving?", MsgBoxStyle.Exclamation + vbYesNo, "Ok to continue?") = vbNo Then
                         Exit Sub
                     Else
