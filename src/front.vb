@@ -1168,11 +1168,11 @@ Public Class front
                 .YAxisScaleMode = Super2d3dGraphLibrary.SCALEMODE.MANUAL
                 .YAxisScaleMinimum = 0.0
                 .YAxisScaleMaximum = CLng(hold)
-                .YAxisDividersCount = CLng(5)
+                .YAxisDividersCount = 5
                 .XAxisScaleMode = Super2d3dGraphLibrary.SCALEMODE.MANUAL
                 .XAxisScaleMinimum = 1.0
                 .XAxisScaleMaximum = X + 1
-                .XAxisDividersCount = CLng(X)
+                .XAxisDividersCount = X
                 .YAxisTitle = "   "
                 .XAxisTitle = "   "
                 .ShowXAxis = True

@@ -395,7 +395,7 @@ Module printbits
                     .PDFPAGE_SetRGBColorFill(0, 0, 0)
                     .PDFPAGE_SetLineWidth(1)
                     .PDFPAGE_SetActiveFont(fontname, True, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
-                    .PDFPAGE_UnicodeTextBox(267, toppos - 4, 267 + 60, toppos + 16, "" & getmsg(328), PDFCreatorPilot3Lib.TxHorJust.Tx_Center, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
+                    .PDFPAGE_UnicodeTextBox(267, toppos - 4, 267 + 60, toppos + 16, getmsg(328), PDFCreatorPilot3Lib.TxHorJust.Tx_Center, PDFCreatorPilot3Lib.TxVertJust.Tx_TOP)
                     .PDFPAGE_SetActiveFont(fontname, False, False, False, False, 10, PDFCreatorPilot3Lib.TxFontCharset.Tx_DEFAULT_CHARSET)
                     ' The height argument works out to v + 16.
                     .PDFPAGE_UnicodeTextOutBox(44, (toppos + 16), 10, 506, (toppos + 16 + v - toppos), r.Item("comments"))
