@@ -319,7 +319,6 @@ Public Class outerwin
         Dim dRow As DataRow
         Dim tempdt As New DataTable
         Dim ds As New DataSet
-        Dim myquery As String = ""
 
         Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand(
          "select [labelname],[labeltext],[parent1],[parent2],[parent3] from [translation] where [languageid] = " & glanguageid & " and formname = 'outerwin' order by [parent1],[parent2],[parent3],[labelname]", dbconn

@@ -15,7 +15,7 @@ Public Class siteinfo
 
     Private Sub savebut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles savebut.Click
         Dim cmd As OleDbCommand
-        Dim tmpstring As String, tmpstring2 As String
+        Dim mymsg As String, mycaption As String
         ' One row only: an update has no WHERE, as the printout dialog's logo update.
         If dcount("id", "siteinfo", Nothing) > 0 Then
             cmd = New OleDbCommand("UPDATE siteinfo set surgery = ?, addr1 = ?, addr2 = ?, addr3 = ?, addr4 = ?, postcode = ?, telno = ?, faxno = ?", dbconn)
@@ -28,13 +28,13 @@ Public Class siteinfo
         Try
             cmd.ExecuteNonQuery()
         Catch
-            tmpstring = getmsg(150)
-            tmpstring2 = getmsg(149)
-            If tmpstring = "" Or tmpstring2 = "" Then
-                tmpstring = "Error saving data, please restart the Breath Gas Analysis Software and try again"
-                tmpstring2 = "Error"
+            mymsg = getmsg(150)
+            mycaption = getmsg(149)
+            If mymsg = "" Or mycaption = "" Then
+                mymsg = "Error saving data, please restart the Breath Gas Analysis Software and try again"
+                mycaption = "Error"
             End If
-            MsgBox(tmpstring, MsgBoxStyle.Exclamation, tmpstring2)
+            MsgBox(mymsg, MsgBoxStyle.Exclamation, mycaption)
         End Try
         cmd.Dispose()
     End Sub
